@@ -139,6 +139,138 @@ Partial Public Class Form1
 
     Dim C As Double
 
+    Dim AUX_DP As Integer
+    Dim P1_STD As String
+    Dim P2_STD As String
+    Dim P3_STD As String
+    Dim AUX1 As Double
+    Dim AUX2 As Double
+    Dim AUX3 As Double
+    Dim AUX4 As Double
+    Dim AUX5 As Double
+    Dim AUX6 As Double
+    Dim AUX7 As Double
+    Dim AUX1_Units As String
+    Dim AUX2_Units As String
+    Dim AUX3_Units As String
+    Dim AUX4_Units As String
+    Dim AUX5_Units As String
+    Dim AUX6_Units As String
+    Dim AUX7_Units As String
+    Dim AUX7_ON As Integer
+    Dim AUX7_TREND As Integer
+    Dim PH As Single
+    Dim MV As Single
+    Dim PH_RANGE_FLAG As Integer
+    Dim SAL As Double
+    Dim SSG As Double
+    Dim DOX As Double
+    Dim DOPC As Double
+    Dim TURB As Single
+    Dim TURB_NEG As Integer
+    Dim turb_range_flag As Integer
+    Dim EC_20 As Double
+    Dim EC_25 As Double
+    Dim TEMP_OUT As Single
+    Dim DO_Cap_Flag As Integer
+    Dim ISE_Flag As Integer
+    Dim SC_35_FLAG As Integer
+    Dim ORP_FLAG As Integer
+    Dim Raw_Depth As Single
+    Dim Depth_Offset As Single
+    Dim Baro_set_flag As Integer
+    Dim log_count As Integer
+    Dim log_rate As Integer
+    Dim Filename As String
+
+    Dim Temp_T1 As Single
+    Dim Temp_T2 As Single
+    Dim Temp_T3 As Single
+    Dim Temp_T4 As Single
+    Dim EC_T1 As Single
+    Dim EC_T2 As Single
+    Dim EC_T3 As Single
+    Dim EC_T4 As Single
+    Dim PH_T1 As Single
+    Dim PH_T2 As Single
+    Dim PH_T3 As Single
+    Dim PH_T4 As Single
+    Dim ORP_T1 As Single
+    Dim ORP_T2 As Single
+    Dim ORP_T3 As Single
+    Dim ORP_T4 As Single
+    Dim DO_T1 As Single
+    Dim DO_T2 As Single
+    Dim DO_T3 As Single
+    Dim DO_T4 As Single
+    Dim D_T1 As Single
+    Dim D_T2 As Single
+    Dim D_T3 As Single
+    Dim D_T4 As Single
+    Dim TURB_T1 As Single
+    Dim TURB_T2 As Single
+    Dim TURB_T3 As Single
+    Dim TURB_T4 As Single
+
+    ''' <summary>
+    ''' Values read back from a PROBE_SW 3 calibration block by READ_CAL.
+    ''' </summary>
+    Dim PH7_CAL_REP As Single
+    Dim PH4_CAL_REP As Single
+    Dim PH10_CAL_REP As Single
+    Dim ORP_CAL_REP As Single
+    Dim EC_CAL_REP As Single
+    Dim DO_Z_CAL_REP As Single
+    Dim DO_100_CAL_REP As Single
+    Dim AUX1_P1_CAL_REP As Single
+    Dim AUX1_P2_CAL_REP As Single
+    Dim AUX1_P3_CAL_REP As Single
+    Dim AUX2_P1_CAL_REP As Single
+    Dim AUX2_P2_CAL_REP As Single
+    Dim AUX2_P3_CAL_REP As Single
+    Dim AUX3_P1_CAL_REP As Single
+    Dim AUX3_P2_CAL_REP As Single
+    Dim AUX3_P3_CAL_REP As Single
+    Dim AUX4_P1_CAL_REP As Single
+    Dim AUX4_P2_CAL_REP As Single
+    Dim AUX4_P3_CAL_REP As Single
+    Dim AUX5_P1_CAL_REP As Single
+    Dim AUX5_P2_CAL_REP As Single
+    Dim AUX5_P3_CAL_REP As Single
+    Dim AUX6_P1_CAL_REP As Single
+    Dim AUX6_P2_CAL_REP As Single
+    Dim AUX6_P3_CAL_REP As Single
+
+    ''' <summary>
+    ''' Practical Salinity Scale 1978: coefficients a0 to a5, and the conductivity of standard
+    ''' sea water (S = 35) at 25 C in uS/cm.
+    ''' </summary>
+    Const Sal_K0 As Double = 0.008
+    Const Sal_K1 As Double = -0.1692
+    Const Sal_K2 As Double = 25.3851
+    Const Sal_K3 As Double = 14.0941
+    Const Sal_K4 As Double = -7.0261
+    Const Sal_K5 As Double = 2.7081
+    Const Sal_Sea_EC25 As Double = 53087.0
+    ''' <summary>
+    ''' Pure water density, 1000 - (t - R0)^2 (t + R1) / (t + R2) / R3 in kg/m3.
+    ''' </summary>
+    Const Den_R0 As Double = 3.9863
+    Const Den_R1 As Double = 288.9414
+    Const Den_R2 As Double = 68.12963
+    Const Den_R3 As Double = 508.9292
+    ''' <summary>
+    ''' One-atmosphere A, B and C coefficients of the UNESCO 1980 equation of state of sea water.
+    ''' </summary>
+    Const Den_K00 As Double = 0.824493
+    Const Den_K01 As Double = -0.0040899
+    Const Den_K02 As Double = 0.000076438
+    Const Den_K03 As Double = -0.00000082467
+    Const Den_K04 As Double = 0.0000000053875
+    Const Den_K10 As Double = -0.00572466
+    Const Den_K11 As Double = 0.00010227
+    Const Den_K12 As Double = -0.0000016546
+    Const Den_K20 As Double = 0.00048314
 
 #End Region
 
