@@ -1,0 +1,18 @@
+#!/usr/bin/env bash
+# Builds the program, the probe stand-in, the pseudo-terminal fix and the tests, then runs the
+# tests under Mono with xunit's net48 console runner, on an Xvfb display of its own when none is set.
+set -eu
+cd "$(dirname "$0")/.."
+dotnet build -nologo -v q src/WindowsApplication1.vbproj
+dotnet build -nologo -v q stubs/ProbeStandIn/ProbeStandIn.vbproj
+gcc -shared -fPIC -O2 -o stubs/ptyfix/ptyfix.so stubs/ptyfix/ptyfix.c -ldl
+dotnet build -nologo -v q tests/WindowsApplication1.Tests.vbproj
+if [ -z "${DISPLAY:-}" ]; then
+  Xvfb :97 -screen 0 1600x1000x24 >/dev/null 2>&1 &
+  xvfb=$!
+  trap 'kill $xvfb' EXIT
+  export DISPLAY=:97
+  sleep 1
+fi
+runner=$(find "${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net48" -name xunit.console.exe)
+LD_PRELOAD="$PWD/stubs/ptyfix/ptyfix.so" mono "$runner" tests/bin/WindowsApplication1.Tests.dll -parallel none
