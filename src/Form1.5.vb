@@ -870,6 +870,10 @@ Partial Public Class Form1
         ' The EC cal value is 24 bits with the lowest byte first, clamped to 100 to 99999. For
         ' example, bytes 160, 134, 1 give 100000, shown as 99999.
         EC_CAL_VAL = CAL_DATES(144) * 65536 + CAL_DATES(143) * 256 + CAL_DATES(142)
+        ' SEND_DATE_V5 sends these back, so the probe keeps its EC value.
+        EC_CAL_LSB = CAL_DATES(142)
+        EC_CAL_MSB = CAL_DATES(143)
+        EC_CAL_HSB = CAL_DATES(144)
         If EC_CAL_VAL < 100 Then
             EC_CAL_VAL = 100
         End If

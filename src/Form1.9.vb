@@ -278,8 +278,8 @@ io_error:
 
     End Sub
     Private Sub Cal_ORP_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cal_ORP.Click
-        ' CALC is set here only on PROBE_SW 3 with index 0 or 1; in every other case STAB receives
-        ' the CALC left by the previous command.
+        ' ORP is 217; on PROBE_SW 3 the chosen standard picks 217 or 216.
+        CALC = 217
         If PROBE_SW = 3 Then
             If ORP_CAL_VALUE_BOX.SelectedIndex = 0 Then CALC = 217
             If ORP_CAL_VALUE_BOX.SelectedIndex = 1 Then CALC = 216

@@ -509,7 +509,7 @@ Module Program
             Case 220 : Return Slope()
             Case 219 : If Dual Then Return Whole(c.Turbidity) Else Return Slope()
             Case 217 : Return Whole(c.ORP * 10)
-            Case 216 : If Dual Then Return Whole(c.Turbidity) Else Return Whole(c.ORP * 10)
+            Case 216 : If Dual Then Return Whole(c.Turbidity) Else Return Whole(c.ORP)   ' electrode mV
             Case 222 : Return Whole(c.DOmg * 10)
             Case 223 : Return Whole(c.DOSat * 10)
             Case 224 : If c.EC > 0 Then Return Whole(100.0 * ecValue / c.EC) Else Return 0
@@ -545,7 +545,7 @@ Module Program
                 If v3 Then PutU16(98, Math.Abs(result))
             Case 217, 216
                 Stamp(7)
-                If cmd = 216 Then block(8) = CByte(block(8) Or &H80)
+                If cmd = 216 Then block(8) = CByte(block(8) Or &H80) : result = Whole(cfg.ORP * 10)
                 If v3 Then PutSigned(92, result)
             Case 223
                 Stamp(11)
