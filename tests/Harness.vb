@@ -47,7 +47,7 @@ Public Class Dialogs
             ElseIf TypeOf f Is file_open_error Then
                 Seen.Add(f.Text & "|" & DirectCast(f, file_open_error).Label1.Text)
                 DirectCast(f, file_open_error).OK_Button.PerformClick()
-            ElseIf f.GetType().FullName.StartsWith("System.Windows.Forms.FileDialog") Then
+            ElseIf f.GetType().FullName.StartsWith("System.Windows.Forms.CommonDialog") Then
                 AnswerFileDialog(f)
             End If
         Next
