@@ -6,14 +6,6 @@ Public Class CalibrationTests
         Return Date.Now.Day & "/" & Date.Now.ToString("MMM", Globalization.CultureInfo.InvariantCulture) & "/" & (Date.Now.Year - 2000)
     End Function
 
-    ''' <summary>Clicks a calibration button and returns what the dialog at its end said.</summary>
-    Private Shared Function Calibrate(button As Button, dialogs As Dialogs) As String
-        Dim before = dialogs.Seen.Count
-        button.PerformClick()
-        Ui.WaitFor(Function() dialogs.Seen.Count > before AndAlso Not dialogs.Last.Contains("Warning!|"), 30, button.Name)
-        Return dialogs.Last
-    End Function
-
     Private Const Done As String = "Calibration Complete!|Calibration complete" & vbCrLf & vbCrLf
 
     <Fact>
@@ -35,12 +27,12 @@ Public Class CalibrationTests
                     Assert.True(form.GroupBox3.Enabled)
                     Assert.True(form.SAVE_REPORT_BUTTON.Enabled)
 
-                    Assert.Equal(Done & "ORP offset = 230.5 mV", Calibrate(form.Cal_ORP, dialogs))
+                    Assert.Equal(Done & "ORP offset = 230.5 mV", Ui.Calibrate(form.Cal_ORP, dialogs))
                     Assert.Equal(Today(), form.ORP_CAL_BOX.Text)
-                    Assert.Equal(Done & "DO output = 8500mV", Calibrate(form.Cal_DO_Zero, dialogs))
+                    Assert.Equal(Done & "DO output = 8500mV", Ui.Calibrate(form.Cal_DO_Zero, dialogs))
                     Assert.Equal(Today(), form.DO_CAL_ZERO_BOX.Text)
                     form.EC_STD_BOX.SelectedIndex = 1
-                    Assert.Equal(Done & "EC cell constant = 9.12", Calibrate(form.CAL_EC_BUTTON, dialogs))
+                    Assert.Equal(Done & "EC cell constant = 9.12", Ui.Calibrate(form.CAL_EC_BUTTON, dialogs))
                     Assert.Equal(Today(), form.EC_CAL_BOX.Text)
                     Assert.Equal(1, form.EC_STD_BOX.SelectedIndex)
                 End Sub)
@@ -83,22 +75,22 @@ Public Class CalibrationTests
                     Ui.Connect(form)
                     form.Timer2.Interval = 20
                     Const Ph7First = "Calibration error!|You must calibrate the pH7.00 point first within this session"
-                    Assert.Equal(Ph7First, Calibrate(form.Cal_pH_4, dialogs))
-                    Assert.Equal(Ph7First, Calibrate(form.Cal_pH_10, dialogs))
-                    Assert.Equal("Calibration error!|   You must calibrate Point 1 first within this session", Calibrate(form.CAL_A1_P2, dialogs))
-                    Assert.Equal("Calibration error!|   You must calibrate Points 1 and 2 first within this session", Calibrate(form.CAL_A1_P3, dialogs))
+                    Assert.Equal(Ph7First, Ui.Calibrate(form.Cal_pH_4, dialogs))
+                    Assert.Equal(Ph7First, Ui.Calibrate(form.Cal_pH_10, dialogs))
+                    Assert.Equal("Calibration error!|   You must calibrate Point 1 first within this session", Ui.Calibrate(form.CAL_A1_P2, dialogs))
+                    Assert.Equal("Calibration error!|   You must calibrate Points 1 and 2 first within this session", Ui.Calibrate(form.CAL_A1_P3, dialogs))
                     Assert.False(form.STAB_BOX.Visible)
 
                     ' Turbidity (type 6) has no point 2: point 3 follows point 1.
-                    Assert.Equal("Calibration error!|   You must calibrate Point 1 first within this session", Calibrate(form.CAL_A2_P3, dialogs))
-                    Assert.Equal(Done & "Electrode output = 6 mV", Calibrate(form.CAL_A2_P1, dialogs))
-                    Assert.Equal(Done & "Electrode output = 6 mV", Calibrate(form.CAL_A2_P3, dialogs))
+                    Assert.Equal("Calibration error!|   You must calibrate Point 1 first within this session", Ui.Calibrate(form.CAL_A2_P3, dialogs))
+                    Assert.Equal(Done & "Electrode output = 6 mV", Ui.Calibrate(form.CAL_A2_P1, dialogs))
+                    Assert.Equal(Done & "Electrode output = 6 mV", Ui.Calibrate(form.CAL_A2_P3, dialogs))
                     Assert.Equal(Today(), form.AUX2_P3.Text)
 
-                    Calibrate(form.Cal_pH_7, dialogs)
+                    Ui.Calibrate(form.Cal_pH_7, dialogs)
                     probe.SetValues("pH=4.00", "pHmV=177.0")
                     Ui.WaitFor(Function() form.PH_BOX.Text = "4.00", 5, "pH 4")
-                    Assert.Equal(Done & "pH slope = 59.0 mV/pH", Calibrate(form.Cal_pH_4, dialogs))
+                    Assert.Equal(Done & "pH slope = 59.0 mV/pH", Ui.Calibrate(form.Cal_pH_4, dialogs))
                 End Sub)
         End Using
     End Sub
@@ -110,11 +102,11 @@ Public Class CalibrationTests
                 Sub(form, dialogs)
                     Ui.Connect(form)
                     form.Timer2.Interval = 20
-                    Assert.Equal("Calibration error!| Temperature must be below 40C" & vbCrLf & "Please cool and start again", Calibrate(form.Cal_pH_7, dialogs))
+                    Assert.Equal("Calibration error!| Temperature must be below 40C" & vbCrLf & "Please cool and start again", Ui.Calibrate(form.Cal_pH_7, dialogs))
                     Assert.False(form.STAB_BOX.Visible)
                     probe.SetValues("Temperature=3.00")
                     Ui.WaitFor(Function() form.TEMP_BOX.Text = "3.00 C", 5, "3 C")
-                    Assert.Equal("Calibration error!| Temperature must be above 5C" & vbCrLf & "Please warm and start again", Calibrate(form.Cal_pH_7, dialogs))
+                    Assert.Equal("Calibration error!| Temperature must be above 5C" & vbCrLf & "Please warm and start again", Ui.Calibrate(form.Cal_pH_7, dialogs))
                     Assert.Equal("1/Jun/26", form.PH7_CAL_BOX.Text)
                     Assert.False(form.SAVE_REPORT_BUTTON.Enabled)
                 End Sub)
@@ -128,14 +120,14 @@ Public Class CalibrationTests
                 Sub(form, dialogs)
                     Ui.Connect(form)
                     form.Timer2.Interval = 20
-                    Assert.StartsWith("Calibration error!|The readings are outside the calibration limits", Calibrate(form.Cal_pH_7, dialogs))
+                    Assert.StartsWith("Calibration error!|The readings are outside the calibration limits", Ui.Calibrate(form.Cal_pH_7, dialogs))
                     Assert.Equal("1/Jun/26", form.PH7_CAL_BOX.Text)
                     probe.SetValues("CalReply=U")
-                    Assert.StartsWith("Calibration error!|There is a problem with the DO sensor.", Calibrate(form.Cal_DO_100, dialogs))
+                    Assert.StartsWith("Calibration error!|There is a problem with the DO sensor.", Ui.Calibrate(form.Cal_DO_100, dialogs))
                     probe.SetValues("CalReply=D")
-                    Assert.Equal(Done & "Electrode output = 123 mV", Calibrate(form.Cal_A1_P1, dialogs))
+                    Assert.Equal(Done & "Electrode output = 123 mV", Ui.Calibrate(form.Cal_A1_P1, dialogs))
                     probe.SetValues("CalReply=T")
-                    Assert.StartsWith("Calibration error!|The temperature of Point 2 must be within 1C of Point 1", Calibrate(form.CAL_A1_P2, dialogs))
+                    Assert.StartsWith("Calibration error!|The temperature of Point 2 must be within 1C of Point 1", Ui.Calibrate(form.CAL_A1_P2, dialogs))
                     Assert.True(form.Timer1.Enabled)
                 End Sub)
         End Using
@@ -148,7 +140,7 @@ Public Class CalibrationTests
                 Sub(form, dialogs)
                     Ui.Connect(form)
                     form.Timer2.Interval = 20
-                    Assert.StartsWith("Calibration error!| The readings will not stabilise", Calibrate(form.Cal_A1_P1, dialogs))
+                    Assert.StartsWith("Calibration error!| The readings will not stabilise", Ui.Calibrate(form.Cal_A1_P1, dialogs))
                     Assert.False(form.STAB_BOX.Visible)
 
                     form.Timer2.Interval = 1000
@@ -170,7 +162,7 @@ Public Class CalibrationTests
                 Sub(form, dialogs)
                     Ui.Connect(form)
                     form.Timer2.Interval = 20
-                    Assert.Equal(Done & "pH offset = -12.3 mV", Calibrate(form.Cal_pH_7, dialogs))
+                    Assert.Equal(Done & "pH offset = -12.3 mV", Ui.Calibrate(form.Cal_pH_7, dialogs))
                     Assert.Equal(Today() & "  -12.3mV", form.PH7_CAL_BOX.Text)
                     Assert.Equal(12880D, form.EC_CAL_VALUE_BOX_V5.Value)
 
@@ -178,13 +170,13 @@ Public Class CalibrationTests
                     ecStandards.SelectedIndex = 1
                     Assert.True(form.EC_CAL_VALUE_BOX_V5.Visible)
                     form.EC_CAL_VALUE_BOX_V5.Value = 5000
-                    Assert.Equal(Done & "EC cell constant = 3.54", Calibrate(form.CAL_EC_BUTTON, dialogs))
+                    Assert.Equal(Done & "EC cell constant = 3.54", Ui.Calibrate(form.CAL_EC_BUTTON, dialogs))
                     Assert.Equal(5000D, form.EC_CAL_VALUE_BOX_V5.Value)
                     Assert.Equal(1, ecStandards.SelectedIndex)
                     Assert.Equal(Today() & "  Cell:3.54", form.EC_CAL_BOX.Text)
 
                     form.ORP_CAL_VALUE_BOX.SelectedIndex = 1
-                    Calibrate(form.Cal_ORP, dialogs)
+                    Ui.Calibrate(form.Cal_ORP, dialogs)
                     Assert.Equal(1, form.ORP_CAL_VALUE_BOX.SelectedIndex)
                     Assert.Equal(Today() & "  230.5mV", form.ORP_CAL_BOX.Text)
                 End Sub)
@@ -200,9 +192,9 @@ Public Class CalibrationTests
                     form.Timer2.Interval = 20
                     Assert.Equal("Point 2 Std:", form.AUX1_P3_Label.Text)
                     Assert.Equal(500D, form.AUX1_CAL_VALUE_BOX.Value)
-                    Calibrate(form.Cal_A1_P1, dialogs)
+                    Ui.Calibrate(form.Cal_A1_P1, dialogs)
                     form.AUX1_CAL_VALUE_BOX.Value = 750
-                    Assert.Equal(Done & "Electrode output = 41 mV", Calibrate(form.CAL_A1_P2, dialogs))
+                    Assert.Equal(Done & "Electrode output = 41 mV", Ui.Calibrate(form.CAL_A1_P2, dialogs))
                     Assert.Equal(750D, form.AUX1_CAL_VALUE_BOX.Value)
                     Assert.Equal(Today(), form.AUX1_P2.Text)
                 End Sub)
@@ -218,16 +210,16 @@ Public Class CalibrationTests
                     form.Timer2.Interval = 20
                     Ui.WaitFor(Function() form.cal_depth.Enabled, 5, "Cal Zero")
                     Assert.Equal("Cal Zero", form.cal_depth.Text)
-                    Assert.Equal(Done & "Depth Sensor Output = 13.0 mV", Calibrate(form.cal_depth, dialogs))
+                    Assert.Equal(Done & "Depth Sensor Output = 13.0 mV", Ui.Calibrate(form.cal_depth, dialogs))
                     Assert.StartsWith("Depth Calibration Warning!|You are about to calibrate the Depth Sensor at Zero", dialogs.Seen(dialogs.Seen.Count - 2))
 
                     probe.SetValues("EC=1413", "Depth=1113")
                     Ui.WaitFor(Function() form.cal_depth.Enabled AndAlso form.cal_depth.Text = "Cal 1m", 5, "Cal 1m")
-                    Assert.Equal(Done & "Depth Sensor Output = 113.0 mV", Calibrate(form.cal_depth, dialogs))
+                    Assert.Equal(Done & "Depth Sensor Output = 113.0 mV", Ui.Calibrate(form.cal_depth, dialogs))
                     Assert.StartsWith("Depth Calibration Warning!|You are about to calibrate the Depth Sensor at 1 meter.", dialogs.Seen(dialogs.Seen.Count - 2))
 
                     form.EC_STD_BOX.SelectedIndex = 2
-                    Assert.Equal(Done & "No individual electrode calibration reports are generated when using RapidCal", Calibrate(form.RAPIDCAL_BUTTON, dialogs))
+                    Assert.Equal(Done & "No individual electrode calibration reports are generated when using RapidCal", Ui.Calibrate(form.RAPIDCAL_BUTTON, dialogs))
                     Assert.Equal(0, form.EC_STD_BOX.SelectedIndex)
                     Assert.Equal(Today(), form.PH7_CAL_BOX.Text)
                 End Sub)

@@ -130,8 +130,7 @@ Public Class ConnectTests
                 Sub(form, dialogs)
                     Ui.Connect(form)
                     form.Timer2.Interval = 20
-                    form.Cal_pH_7.PerformClick()
-                    Ui.WaitFor(Function() dialogs.Last.StartsWith("Calibration Complete!"), 30, "the calibration")
+                    Assert.StartsWith("Calibration Complete!|", Ui.Calibrate(form.Cal_pH_7, dialogs))
                     dialogs.WarningAnswer = DialogResult.Cancel
                     form.Connect_button.PerformClick()
                     Assert.StartsWith("Calibration data not saved!|", dialogs.Last)

@@ -139,6 +139,14 @@ Public Module Ui
         End While
     End Sub
 
+    ''' <summary>Clicks a calibration button and returns what the dialog at its end said.</summary>
+    Public Function Calibrate(button As Button, dialogs As Dialogs) As String
+        Dim before = dialogs.Seen.Count
+        button.PerformClick()
+        Ui.WaitFor(Function() dialogs.Seen.Count > before AndAlso Not dialogs.Last.Contains("Warning!|"), 30, button.Name)
+        Return dialogs.Last
+    End Function
+
     Public Sub Pump(seconds As Double)
         Dim limit = Date.Now.AddSeconds(seconds)
         While Date.Now < limit

@@ -72,8 +72,7 @@ Public Class ProbeJobTests
                 Sub(form, dialogs)
                     Ui.Connect(form)
                     form.Timer2.Interval = 20
-                    form.Cal_pH_7.PerformClick()
-                    Ui.WaitFor(Function() form.SAVE_REPORT_BUTTON.Enabled, 30, "the calibration")
+                    Ui.Calibrate(form.Cal_pH_7, dialogs)
                     dialogs.SaveAs = file
                     form.SAVE_REPORT_BUTTON.PerformClick()
                     Assert.Equal("FileDialog|Save calibration certificate", dialogs.Last)
@@ -102,8 +101,7 @@ Public Class ProbeJobTests
                 Sub(form, dialogs)
                     Ui.Connect(form)
                     form.Timer2.Interval = 20
-                    form.Cal_DO_100.PerformClick()
-                    Ui.WaitFor(Function() form.SAVE_REPORT_BUTTON.Enabled, 30, "the calibration")
+                    Ui.Calibrate(form.Cal_DO_100, dialogs)
                     dialogs.SaveAs = dual
                     form.SAVE_REPORT_BUTTON.PerformClick()
                 End Sub)
@@ -112,8 +110,7 @@ Public Class ProbeJobTests
                 Sub(form, dialogs)
                     Ui.Connect(form)
                     form.Timer2.Interval = 20
-                    form.Cal_DO_100.PerformClick()
-                    Ui.WaitFor(Function() form.SAVE_REPORT_BUTTON.Enabled, 30, "the calibration")
+                    Ui.Calibrate(form.Cal_DO_100, dialogs)
                     ' Closing the window with the calibration unsaved offers the same save.
                     dialogs.SaveAs = single7
                     form.Close()
