@@ -28,7 +28,7 @@ Partial Class Error_box
         '
         Me.Label1.Location = New System.Drawing.Point(12, 12)
         Me.Label1.Name = "Label1"
-        Me.Label1.Size = New System.Drawing.Size(396, 96)
+        Me.Label1.Size = New System.Drawing.Size(456, 136)
         Me.Label1.TabIndex = 0
         Me.Label1.Text = "Label1"
         Me.Label1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
@@ -36,7 +36,7 @@ Partial Class Error_box
         'OK_Button
         '
         Me.OK_Button.DialogResult = System.Windows.Forms.DialogResult.OK
-        Me.OK_Button.Location = New System.Drawing.Point(172, 116)
+        Me.OK_Button.Location = New System.Drawing.Point(202, 156)
         Me.OK_Button.Name = "OK_Button"
         Me.OK_Button.Size = New System.Drawing.Size(76, 26)
         Me.OK_Button.TabIndex = 1
@@ -47,7 +47,7 @@ Partial Class Error_box
         Me.AcceptButton = Me.OK_Button
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(420, 154)
+        Me.ClientSize = New System.Drawing.Size(480, 194)
         Me.Controls.Add(Me.OK_Button)
         Me.Controls.Add(Me.Label1)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog

@@ -29,7 +29,7 @@ Partial Class Warning_Box
         '
         Me.Label1.Location = New System.Drawing.Point(12, 12)
         Me.Label1.Name = "Label1"
-        Me.Label1.Size = New System.Drawing.Size(396, 96)
+        Me.Label1.Size = New System.Drawing.Size(456, 136)
         Me.Label1.TabIndex = 0
         Me.Label1.Text = "Label1"
         Me.Label1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
@@ -37,7 +37,7 @@ Partial Class Warning_Box
         'OK_Button
         '
         Me.OK_Button.DialogResult = System.Windows.Forms.DialogResult.OK
-        Me.OK_Button.Location = New System.Drawing.Point(124, 116)
+        Me.OK_Button.Location = New System.Drawing.Point(154, 156)
         Me.OK_Button.Name = "OK_Button"
         Me.OK_Button.Size = New System.Drawing.Size(76, 26)
         Me.OK_Button.TabIndex = 1
@@ -46,7 +46,7 @@ Partial Class Warning_Box
         'Cancel_Button
         '
         Me.Cancel_Button.DialogResult = System.Windows.Forms.DialogResult.Cancel
-        Me.Cancel_Button.Location = New System.Drawing.Point(220, 116)
+        Me.Cancel_Button.Location = New System.Drawing.Point(250, 156)
         Me.Cancel_Button.Name = "Cancel_Button"
         Me.Cancel_Button.Size = New System.Drawing.Size(76, 26)
         Me.Cancel_Button.TabIndex = 2
@@ -58,7 +58,7 @@ Partial Class Warning_Box
         Me.CancelButton = Me.Cancel_Button
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(420, 154)
+        Me.ClientSize = New System.Drawing.Size(480, 194)
         Me.Controls.Add(Me.Cancel_Button)
         Me.Controls.Add(Me.OK_Button)
         Me.Controls.Add(Me.Label1)
