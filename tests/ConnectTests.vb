@@ -109,16 +109,23 @@ Public Class ConnectTests
     End Sub
 
     <Fact>
-    Public Sub ProbeThatStopsAnsweringEndsInCommunicationsError()
+    Public Sub BadChecksumsOrSilenceEndInCommunicationsError()
         Using probe As New ProbeStandIn()
             Ui.Run(
                 Sub(form, dialogs)
                     Ui.Connect(form)
-                    probe.SetValues("Silent=1")
-                    Ui.WaitFor(Function() dialogs.Seen.Count > 0, 20, "the error")
-                    Assert.StartsWith("Communications Error!|There was a problem with the connection", dialogs.Last)
+                    probe.SetValues("BadChecksum=1")
+                    Ui.WaitFor(Function() dialogs.Seen.Count > 0, 20, "the checksum error")
+                    Assert.StartsWith("Communications Error!|There was a problem with the data transfer", dialogs.Last)
                     Assert.False(form.Timer1.Enabled)
                     Assert.Equal("", form.PROBE_SN_BOX.Text)
+
+                    probe.SetValues("BadChecksum=0")
+                    Ui.Connect(form)
+                    probe.SetValues("Silent=1")
+                    Ui.WaitFor(Function() dialogs.Seen.Count > 1, 20, "the connection error")
+                    Assert.StartsWith("Communications Error!|There was a problem with the connection", dialogs.Last)
+                    Assert.False(form.Timer1.Enabled)
                 End Sub)
         End Using
     End Sub

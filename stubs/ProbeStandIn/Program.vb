@@ -289,11 +289,9 @@ Module Program
     ' ---------------------------------------------------------------- readings
 
     Private Sub SendReading()
-        If Dual Then
-            Send(Frame(DualData()))
-        Else
-            Send(Frame(SingleData()))
-        End If
+        Dim r As Byte() = Frame(If(Dual, DualData(), SingleData()))
+        If cfg.BadChecksum Then r(r.Length - 1) = CByte(r(r.Length - 1) Xor &HFF)
+        Send(r)
     End Sub
 
     ' Data bytes D1..Dn (index 0 unused) plus their XOR.

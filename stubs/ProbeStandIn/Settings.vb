@@ -41,6 +41,7 @@ Public Class Settings
     Public CalReply As Char = "D"c
     Public Clean As String = "done"
     Public Silent As Boolean = False
+    Public BadChecksum As Boolean = False
 
     Public Sub New()
         For i As Integer = 0 To 6
@@ -138,6 +139,7 @@ Public Class Settings
                 If c <> "done" And c <> "jammed" Then Throw New FormatException("done or jammed")
                 Clean = c
             Case "silent" : Silent = Flag(value)
+            Case "badchecksum" : BadChecksum = Flag(value)
             Case Else
                 Program.Log("unknown key: " & key)
         End Select
