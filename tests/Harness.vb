@@ -1,5 +1,5 @@
 ' Test helpers. Ui runs Form1, created as the program creates it (My.Forms' default instance), on
-' a UI thread of its own and answers the program's dialogs; ProbeStandIn starts the probe
+' the tests' UI thread and answers the program's dialogs; ProbeStandIn starts the probe
 ' stand-in from stubs/ behind socat on /dev/ttyUSB0 with a settings file of the test's own.
 
 ''' <summary>
@@ -14,6 +14,7 @@ Public Class Dialogs
     Public SaveAs As String
     Private WithEvents Poll As New System.Windows.Forms.Timer With {.Interval = 50}
     Private ReadOnly Answered As New HashSet(Of Form)
+    Private ReadOnly Watched As New HashSet(Of Form)
 
     Public Sub New()
         Poll.Start()
@@ -35,7 +36,7 @@ Public Class Dialogs
             ' Mono keeps a dialog's last DialogResult when it is shown again, so answered dialogs
             ' are remembered until they are hidden.
             If Not f.Visible OrElse Not Answered.Add(f) Then Continue For
-            AddHandler f.VisibleChanged, Sub(s, args) If Not DirectCast(s, Form).Visible Then Answered.Remove(DirectCast(s, Form))
+            If Watched.Add(f) Then AddHandler f.VisibleChanged, Sub(s, args) If Not DirectCast(s, Form).Visible Then Answered.Remove(DirectCast(s, Form))
             If TypeOf f Is Error_box Then
                 Seen.Add(f.Text & "|" & DirectCast(f, Error_box).Label1.Text)
                 DirectCast(f, Error_box).OK_Button.PerformClick()
