@@ -50,7 +50,7 @@ Partial Public Class Form1
             'CONDUCTIVITY
             Exit Sub
 
-        ElseIf (Probe_type >= 2 Or Probe_type <= 4) And PSW1 >= 4 And PSW2 = 0 And PSW3 >= 6 Then
+        ElseIf (Probe_type >= 2 And Probe_type <= 4) And PSW1 >= 4 And PSW2 = 0 And PSW3 >= 6 Then
             'LOLEC,WB1LLEC,WET2LEC
             Exit Sub
 

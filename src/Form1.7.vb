@@ -57,14 +57,14 @@ Partial Public Class Form1
         End If
 
         ' Where the sign bit sits depends on the probe. PROBE_SW 0 uses bit 2 of Data(8). Types
-        ' above 7 use bit 7 of Data(8) for temperature and bit 6 for turbidity. Otherwise bit 7 of
+        ' above 6 use bit 7 of Data(8) for temperature and bit 6 for turbidity. Otherwise bit 7 of
         ' Data(7) is used. Each flag bit is cleared so it does not enter the value.
         Neg_Flag = 0
         TURB_NEG = 0
         If PROBE_SW = 0 Then
             If ((Data(8) And &H4) <> 0) Then Neg_Flag = 1
             Data(8) = Data(8) And &H3
-        ElseIf (Probe_type > 7) Then
+        ElseIf (Probe_type > 6) Then
             If ((Data(8) And &H80) <> 0) Then Neg_Flag = 1
             If ((Data(8) And &H40) <> 0) Then TURB_NEG = 1
             Data(8) = Data(8) And &HF

@@ -46,6 +46,17 @@ Public Class ConnectTests
                     Assert.Equal("7.00", form.PH_BOX.Text)
                     Assert.Equal("230.5mV", form.ORP_BOX.Text)
                 End Sub)
+            ' Probe_type 7 on 4.06: temperature sign in D8, a full DO low byte; no SC35 standard.
+            probe.SetValues("PSN=1,2,3,4,5,6,7,5,3", "PSW=4,0,6", "Temperature=-2.00", "DO=1.28")
+            Ui.Run(
+                Sub(form, dialogs)
+                    Ui.Connect(form)
+                    Ui.WaitFor(Function() form.DO_BOX.Text <> "", 10, "the DO reading")
+                    Assert.Equal("-2.00 C", form.TEMP_BOX.Text)
+                    Assert.Equal("1.28 mg/L", form.DO_BOX.Text)
+                    form.EC_STD_BOX.SelectedIndex = 3
+                    Assert.Equal(2, form.EC_STD_BOX.SelectedIndex)
+                End Sub)
         End Using
     End Sub
 
@@ -124,6 +135,14 @@ Public Class ConnectTests
                     Ui.Connect(form)
                     probe.SetValues("Silent=1")
                     Ui.WaitFor(Function() dialogs.Seen.Count > 1, 20, "the connection error")
+                    Assert.StartsWith("Communications Error!|There was a problem with the connection", dialogs.Last)
+                    Assert.False(form.Timer1.Enabled)
+
+                    ' An unplugged probe: the port itself is gone, so opening it fails.
+                    probe.SetValues("Silent=0")
+                    Ui.Connect(form)
+                    probe.Dispose()
+                    Ui.WaitFor(Function() dialogs.Seen.Count > 2, 20, "the unplugged probe")
                     Assert.StartsWith("Communications Error!|There was a problem with the connection", dialogs.Last)
                     Assert.False(form.Timer1.Enabled)
                 End Sub)

@@ -376,12 +376,9 @@ Module Program
         If probeSw = 0 Then
             t = Scaled(c.Temperature, 10, &H3FF)
             d(8) = (t >> 8) Or (neg << 2)
-        ElseIf probeType > 7 Then
+        Else
             t = Scaled(c.Temperature, 100, &HFFF)
             d(8) = (t >> 8) Or (neg << 7) Or (If(c.Turbidity < 0, 1, 0) << 6)
-        Else
-            t = Scaled(c.Temperature, 100, &HFFFF)
-            d(8) = t >> 8
         End If
         d(2) = t And &HFF
 
@@ -393,14 +390,7 @@ Module Program
         d(9) = ec And &HFF
 
         Dim dox As Integer = Scaled(c.DOmg, 100, &H7FFF)
-        If probeType = 7 And probeSw > 0 Then
-            ' Bit 7 of D7 carries the temperature sign here, so the DO low byte has seven bits.
-            dox = NearestWithLowBits(dox, &H7F)
-            If dox > &H7FFF Then dox = &H7F7F
-            d(7) = (dox And &H7F) Or (neg << 7)
-        Else
-            d(7) = dox And &HFF
-        End If
+        d(7) = dox And &HFF
         d(11) = (dox >> 8) Or (If(c.DOCap, 1, 0) << 7)
         Dim sat As Integer = Scaled(c.DOSat, 10, &HFFFF)
         d(15) = sat >> 8
