@@ -43,6 +43,7 @@ Partial Public Class Form1
 
         busy_flag = 1
 
+        On Error GoTo L1
         If SerialPort1.IsOpen = False Then SerialPort1.Open()
         ' Each ReadByte waits up to 500 ms. A timeout raises an error that goes to L1.
         SerialPort1.ReadTimeout = 500
@@ -50,8 +51,6 @@ Partial Public Class Form1
         If SerialPort1.IsOpen = True Then SerialPort1.DiscardInBuffer()
         If SerialPort1.IsOpen = True Then SerialPort1.DiscardOutBuffer()
         CRC = 0
-
-        On Error GoTo L1
 
         ' If Depth_cal_flag_1 is neither 0 nor 1, no request byte is sent before the reply is
         ' read.
