@@ -82,14 +82,16 @@ Partial Public Class Form1
         If Logging_Flag = 1 Then CLOSE_LOG()
 
         'After the Aux1_typ is greater than 5 add 10 so that software indexing will take care of different socket assignments on a particular card.
-        If AUX1_TYP > 5 Then AUX1_TYP = AUX1_TYP + 10
-        ' The offset is written back into the shared AUX*_TYP values, so after this call index 6
-        ' is stored and sent as 16. Types of 5 and below are sent unchanged.
-        If AUX2_TYP > 5 Then AUX2_TYP = AUX2_TYP + 10
-        If AUX3_TYP > 5 Then AUX3_TYP = AUX3_TYP + 10
-        If AUX4_TYP > 5 Then AUX4_TYP = AUX4_TYP + 10
-        If AUX5_TYP > 5 Then AUX5_TYP = AUX5_TYP + 10
-        If AUX6_TYP > 5 Then AUX6_TYP = AUX6_TYP + 10
+        ' The offset goes only into the bytes sent, so AUX*_TYP keep the list indexes: index 6 is
+        ' sent as 16. Types of 5 and below are sent unchanged.
+        Dim AUX1_SEND As Integer = AUX1_TYP, AUX2_SEND As Integer = AUX2_TYP, AUX3_SEND As Integer = AUX3_TYP
+        Dim AUX4_SEND As Integer = AUX4_TYP, AUX5_SEND As Integer = AUX5_TYP, AUX6_SEND As Integer = AUX6_TYP
+        If AUX1_SEND > 5 Then AUX1_SEND = AUX1_SEND + 10
+        If AUX2_SEND > 5 Then AUX2_SEND = AUX2_SEND + 10
+        If AUX3_SEND > 5 Then AUX3_SEND = AUX3_SEND + 10
+        If AUX4_SEND > 5 Then AUX4_SEND = AUX4_SEND + 10
+        If AUX5_SEND > 5 Then AUX5_SEND = AUX5_SEND + 10
+        If AUX6_SEND > 5 Then AUX6_SEND = AUX6_SEND + 10
         ' Every serial error from here jumps to L2. A type value above 255 also lands there, since
         ' it cannot be stored in a Byte.
         On Error GoTo L2
@@ -116,30 +118,30 @@ Partial Public Class Form1
             SerialPort1.Write(NAMEbuffer7, 0, 1)
 
             ReDim NAMEbuffer(0)
-            NAMEbuffer(0) = AUX1_TYP 'RREMEMBER AUX SOCKET ASSIGNMENT BUTTON, SET TOO MANY
+            NAMEbuffer(0) = AUX1_SEND 'RREMEMBER AUX SOCKET ASSIGNMENT BUTTON, SET TOO MANY
             SerialPort1.Write(NAMEbuffer, 0, 1)
 
 
             ReDim NAMEbuffer2(0)
-            NAMEbuffer2(0) = AUX2_TYP 'RREMEMBER AUX SOCKET ASSIGNMENT BUTTON, SET TOO MANY
+            NAMEbuffer2(0) = AUX2_SEND 'RREMEMBER AUX SOCKET ASSIGNMENT BUTTON, SET TOO MANY
             SerialPort1.Write(NAMEbuffer2, 0, 1)
 
             ReDim NAMEbuffer3(0)
-            NAMEbuffer3(0) = AUX3_TYP 'RREMEMBER AUX SOCKET ASSIGNMENT BUTTON, SET TOO MANY
+            NAMEbuffer3(0) = AUX3_SEND 'RREMEMBER AUX SOCKET ASSIGNMENT BUTTON, SET TOO MANY
             SerialPort1.Write(NAMEbuffer3, 0, 1)
 
             ReDim NAMEbuffer4(0)
-            NAMEbuffer4(0) = AUX4_TYP 'RREMEMBER AUX SOCKET ASSIGNMENT BUTTON, SET TOO MANY
+            NAMEbuffer4(0) = AUX4_SEND 'RREMEMBER AUX SOCKET ASSIGNMENT BUTTON, SET TOO MANY
 
             SerialPort1.Write(NAMEbuffer4, 0, 1)
 
             ReDim NAMEbuffer5(0)
-            NAMEbuffer5(0) = AUX5_TYP 'RREMEMBER AUX SOCKET ASSIGNMENT BU
+            NAMEbuffer5(0) = AUX5_SEND 'RREMEMBER AUX SOCKET ASSIGNMENT BU
             SerialPort1.Write(NAMEbuffer5, 0, 1)
 
 
             ReDim NAMEbuffer6(0)
-            NAMEbuffer6(0) = AUX6_TYP 'RREMEMBER AUX SOCKET ASSIGNMENT BUTTON, SET TOO MANY
+            NAMEbuffer6(0) = AUX6_SEND 'RREMEMBER AUX SOCKET ASSIGNMENT BUTTON, SET TOO MANY
             SerialPort1.Write(NAMEbuffer6, 0, 1)
 
 
@@ -175,28 +177,28 @@ Partial Public Class Form1
             If CHK = &HDA Then
 
                 ReDim NAMEbuffer(0)
-                NAMEbuffer(0) = AUX1_TYP 'RREMEMBER AUX SOCKET ASSIGNMENT BUTTON, SET TOO MANY
+                NAMEbuffer(0) = AUX1_SEND 'RREMEMBER AUX SOCKET ASSIGNMENT BUTTON, SET TOO MANY
                 SerialPort1.Write(NAMEbuffer, 0, 1)
 
 
                 ReDim NAMEbuffer2(0)
-                NAMEbuffer2(0) = AUX2_TYP 'RREMEMBER AUX SOCKET ASSIGNMENT BUTTON, SET TOO MANY
+                NAMEbuffer2(0) = AUX2_SEND 'RREMEMBER AUX SOCKET ASSIGNMENT BUTTON, SET TOO MANY
                 SerialPort1.Write(NAMEbuffer2, 0, 1)
 
                 ReDim NAMEbuffer3(0)
-                NAMEbuffer3(0) = AUX3_TYP 'RREMEMBER AUX SOCKET ASSIGNMENT BUTTON, SET TOO MANY
+                NAMEbuffer3(0) = AUX3_SEND 'RREMEMBER AUX SOCKET ASSIGNMENT BUTTON, SET TOO MANY
                 SerialPort1.Write(NAMEbuffer3, 0, 1)
 
                 ReDim NAMEbuffer4(0)
-                NAMEbuffer4(0) = AUX4_TYP 'RREMEMBER AUX SOCKET ASSIGNMENT BUTTON, SET TOO MANY
+                NAMEbuffer4(0) = AUX4_SEND 'RREMEMBER AUX SOCKET ASSIGNMENT BUTTON, SET TOO MANY
                 SerialPort1.Write(NAMEbuffer4, 0, 1)
 
                 ReDim NAMEbuffer5(0)
-                NAMEbuffer5(0) = AUX5_TYP 'RREMEMBER AUX SOCKET ASSIGNMENT BU
+                NAMEbuffer5(0) = AUX5_SEND 'RREMEMBER AUX SOCKET ASSIGNMENT BU
                 SerialPort1.Write(NAMEbuffer5, 0, 1)
 
                 ReDim NAMEbuffer6(0)
-                NAMEbuffer6(0) = AUX6_TYP 'RREMEMBER AUX SOCKET ASSIGNMENT BUTTON, SET TOO MANY
+                NAMEbuffer6(0) = AUX6_SEND 'RREMEMBER AUX SOCKET ASSIGNMENT BUTTON, SET TOO MANY
                 SerialPort1.Write(NAMEbuffer6, 0, 1)
 
                 CHK = (SerialPort1.ReadByte)
