@@ -402,8 +402,8 @@ Partial Public Class Form1
 
         End If
 
-        ' This runs for every 219, including the pH 10 case above.
-        If CALC = 219 Then
+        ' 219 is the AUX1 point 2 only where it is not pH 10, as above.
+        If CALC = 219 And Probe_type > 6 Then
 
             AUX1_P2_CAL_REPORT = Cal_Rep
             AUX1_P2_CAL_temp = Temp
@@ -810,7 +810,7 @@ Partial Public Class Form1
         End If
 
         ' After 120 ticks without a stable reading, the wait ends with an error.
-        If Cal_Count = 120 Then
+        If Cal_Count = 120 And Cal_Start = 0 Then
             Timer2.Stop()
             Cal_Flag = 0
             Cal_Start = 0
@@ -1110,7 +1110,7 @@ HARDCODE:
             Cal_Rep = Cal_Rep
             Cal_Text = "Electrode output = " & Format(Cal_Rep, "0") & " mV"
         End If
-        If CALC = 219 And Probe_type > 7 Then
+        If CALC = 219 And Probe_type > 6 Then
             Cal_Rep = Cal_Rep
             Cal_Text = "Electrode output = " & Format(Cal_Rep, "0") & " mV"
         End If

@@ -53,10 +53,8 @@ Partial Public Class Form1
         FileOpen(1, Filename, OpenMode.Output, OpenAccess.Write)
         Me.Cursor = Cursors.WaitCursor
 
-        ' From here on, write errors are ignored instead of jumping to L1. A failed Print leaves
-        ' the report incomplete, but the file is still closed at label 100. Only the dialog and
-        ' FileOpen above can reach L1.
-        On Error Resume Next
+        ' A failed Print goes to L1 too: the file is closed there and Cal_Saved stays as it was.
+        On Error GoTo L1
 
         ' Print adds no line break of its own, so every line ending is an explicit vbCrLf and each
         ' data row starts with one. Fields are separated by vbTab to keep the four columns
@@ -678,14 +676,15 @@ Partial Public Class Form1
 
 100:    FileClose(1)
         Me.Cursor = Cursors.Arrow
-        ' This line is reached only after the file is written and closed. A cancelled dialog or a
-        ' failed open leaves Cal_Saved unchanged.
+        ' This line is reached only after the file is written and closed. A cancelled dialog, a
+        ' failed open or a failed write leaves Cal_Saved unchanged.
         Cal_Saved = 0
         Exit Sub
 
-' This is the error path for the dialog and FileOpen. It sets the cursor back to the arrow, beeps
-' and shows file_open_error. Resume Next keeps a failure here from raising again.
-L1:     On Error Resume Next : Me.Cursor = Cursors.Arrow : Beep() : file_open_error.ShowDialog() : Exit Sub
+' This is the error path for the dialog, FileOpen and the writes. It closes the file, sets the
+' cursor back to the arrow, beeps and shows file_open_error. Resume Next keeps a failure here from
+' raising again.
+L1:     On Error Resume Next : FileClose(1) : Me.Cursor = Cursors.Arrow : Beep() : file_open_error.ShowDialog() : Exit Sub
 
     End Sub
 
