@@ -51,7 +51,6 @@ Public Class ConnectTests
             Ui.Run(
                 Sub(form, dialogs)
                     Ui.Connect(form)
-                    Ui.WaitFor(Function() form.DO_BOX.Text <> "", 10, "the DO reading")
                     Assert.Equal("-2.00 C", form.TEMP_BOX.Text)
                     Assert.Equal("1.28 mg/L", form.DO_BOX.Text)
                     form.EC_STD_BOX.SelectedIndex = 3
@@ -120,7 +119,7 @@ Public Class ConnectTests
     End Sub
 
     <Fact>
-    Public Sub BadChecksumsOrSilenceEndInCommunicationsError()
+    Public Sub BadChecksumsSilenceOrUnpluggingEndInCommunicationsError()
         Using probe As New ProbeStandIn()
             Ui.Run(
                 Sub(form, dialogs)
