@@ -299,7 +299,7 @@ io_error:
         STAB()
 
     End Sub
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CAL_EC_BUTTON.Click
+    Private Sub CAL_EC_BUTTON_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CAL_EC_BUTTON.Click
         ' 224 is the default. Each later matching block overwrites CALC, so when several
         ' conditions hold the last one (PROBE_SW 3) wins, and with no standard selected CALC stays
         ' 224.

@@ -216,7 +216,7 @@ L1:
 
     End Sub
 
-    Private Sub ComboBox2_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles AUX3_TYPE.SelectedIndexChanged
+    Private Sub AUX3_TYPE_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles AUX3_TYPE.SelectedIndexChanged
 
         If AUX_CHANGE_FLAG = 0 Then
             Exit Sub
