@@ -640,7 +640,7 @@ Partial Public Class Form1
         Cal_Flag = 0
         P2_Flag = 0
         P3_Flag = 0
-        Depth_cal_flag_1 = 0
+        Depth_Cal_Active = 0
         ENABLE_BOXES()
         READ_CAL()
 
@@ -942,7 +942,7 @@ ERR:
         End If
         Timer1.Start()
         STAB_BOX.Visible = False
-        Depth_cal_flag_1 = 0
+        Depth_Cal_Active = 0
         Exit Sub
 
 BAD_RANGE:
@@ -967,7 +967,7 @@ BAD_RANGE:
         End If
         Timer1.Start()
         STAB_BOX.Visible = False
-        Depth_cal_flag_1 = 0
+        Depth_Cal_Active = 0
         Exit Sub
 
 BAD_TEMP:
@@ -996,7 +996,7 @@ BAD_TEMP:
         End If
         Timer1.Start()
         STAB_BOX.Visible = False
-        Depth_cal_flag_1 = 0
+        Depth_Cal_Active = 0
         Exit Sub
 
 
@@ -1016,7 +1016,7 @@ DO_BAD:
         End If
         Timer1.Start()
         STAB_BOX.Visible = False
-        Depth_cal_flag_1 = 0
+        Depth_Cal_Active = 0
         Exit Sub
 
 NEXT_BIT:
@@ -1028,7 +1028,7 @@ NEXT_BIT:
         If CALC = 233 Then
             depth_cal_flag = depth_cal_flag + 1
         End If
-        Depth_cal_flag_1 = 0
+        Depth_Cal_Active = 0
         ' A RapidCal (226) reads no result bytes, so CHK and CAL keep earlier values. The number
         ' computed below is never shown or stored for 226.
         If CALC = 226 Then GoTo HARDCODE
@@ -1069,7 +1069,7 @@ HARDCODE:
         If CALC = 233 Then
             Cal_Rep = Cal_Rep / 10
             Cal_Text = "Depth Sensor Output = " & Format(Cal_Rep, "0.0") & " mV"
-            Depth_cal_flag_1 = 0
+            Depth_Cal_Active = 0
         End If
 
         If CALC = 220 Then
@@ -1140,7 +1140,7 @@ HARDCODE:
             SAVE_REPORT_BUTTON.Enabled = True
 
         End If
-        Depth_cal_flag_1 = 0
+        Depth_Cal_Active = 0
     End Sub
 
     Private Sub SEND_AUX1_CAL()

@@ -14,14 +14,14 @@ Partial Public Class Form1
     Dim CALC As Double
     Dim CRC_FAIL As Integer
     Dim Cleaning_Flag As Integer
-    Dim Temp1 As Single
+    Dim Month_Code As Single
     Dim AUX3_TYP As Integer
     Dim AUX3_GS As Single
     Dim Decade As String
     Dim text_out As String
     Dim xx As Single
     Dim yy As Single
-    Dim Depth_cal_flag_1 As Integer
+    Dim Depth_Cal_Active As Integer
 
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
 
@@ -52,9 +52,9 @@ Partial Public Class Form1
         If SerialPort1.IsOpen = True Then SerialPort1.DiscardOutBuffer()
         CRC = 0
 
-        ' If Depth_cal_flag_1 is neither 0 nor 1, no request byte is sent before the reply is
+        ' If Depth_Cal_Active is neither 0 nor 1, no request byte is sent before the reply is
         ' read.
-        If Depth_cal_flag_1 = 0 Then
+        If Depth_Cal_Active = 0 Then
             Dim data1(0) As Byte
             ' Pressure is sent as one byte, e.g. 1013 gives (1013-650)/2 = 181.5, sent as 182. A
             ' result outside 0-255 raises an overflow, which goes to L1 like any other comms
@@ -63,7 +63,7 @@ Partial Public Class Form1
             SerialPort1.Write(data1, 0, 1)
         End If
 
-        If Depth_cal_flag_1 = 1 Then
+        If Depth_Cal_Active = 1 Then
             If Baro_Box.Value > 899 Then
                 Dim data1(0) As Byte
                 ' Only the amount above 900 is sent, e.g. 1013 gives 113. Below 900, 0 is sent.
@@ -187,23 +187,23 @@ L1:
 
     End Sub
     Private Sub Convert_Month()
-        ' A Temp1 of 0 sets all date parts to placeholders. A value above 12 leaves Month as it
+        ' A Month_Code of 0 sets all date parts to placeholders. A value above 12 leaves Month as it
         ' was before.
-        If Temp1 = 0 Then Month = "---"
-        If Temp1 = 0 Then Decade = "--"
-        If Temp1 = 0 Then Day = "--"
-        If Temp1 = 1 Then Month = "Jan"
-        If Temp1 = 2 Then Month = "Feb"
-        If Temp1 = 3 Then Month = "Mar"
-        If Temp1 = 4 Then Month = "Apr"
-        If Temp1 = 5 Then Month = "May"
-        If Temp1 = 6 Then Month = "Jun"
-        If Temp1 = 7 Then Month = "Jul"
-        If Temp1 = 8 Then Month = "Aug"
-        If Temp1 = 9 Then Month = "Sep"
-        If Temp1 = 10 Then Month = "Oct"
-        If Temp1 = 11 Then Month = "Nov"
-        If Temp1 = 12 Then Month = "Dec"
+        If Month_Code = 0 Then Month = "---"
+        If Month_Code = 0 Then Decade = "--"
+        If Month_Code = 0 Then Day = "--"
+        If Month_Code = 1 Then Month = "Jan"
+        If Month_Code = 2 Then Month = "Feb"
+        If Month_Code = 3 Then Month = "Mar"
+        If Month_Code = 4 Then Month = "Apr"
+        If Month_Code = 5 Then Month = "May"
+        If Month_Code = 6 Then Month = "Jun"
+        If Month_Code = 7 Then Month = "Jul"
+        If Month_Code = 8 Then Month = "Aug"
+        If Month_Code = 9 Then Month = "Sep"
+        If Month_Code = 10 Then Month = "Oct"
+        If Month_Code = 11 Then Month = "Nov"
+        If Month_Code = 12 Then Month = "Dec"
 
     End Sub
 

@@ -73,27 +73,27 @@ Partial Public Class Form1
         ' Each date is three bytes: day, month code (turned into Month by Convert_Month) and
         ' Decade. This one date is shown for both pH4 and pH10.
         Day = CAL_DATES(1)
-        Temp1 = CAL_DATES(2)
+        Month_Code = CAL_DATES(2)
         Decade = CAL_DATES(3)
         Convert_Month()
         PH4_CAL_BOX.Text = Day & "/" & Month & "/" & Decade
         PH10_CAL_BOX.Text = Day & "/" & Month & "/" & Decade
 
         Day = CAL_DATES(4)
-        Temp1 = CAL_DATES(5)
+        Month_Code = CAL_DATES(5)
         Decade = CAL_DATES(6)
         Convert_Month()
         PH7_CAL_BOX.Text = Day & "/" & Month & "/" & Decade
 
         Day = CAL_DATES(7)
-        Temp1 = CAL_DATES(8)
+        Month_Code = CAL_DATES(8)
         Decade = CAL_DATES(9)
 
         ORP_FLAG = 0
         ' The high bit of the ORP month byte carries ORP_FLAG and is stripped before
         ' Convert_Month. For example, 133 gives month code 5 with the flag set.
-        If Temp1 > 127 Then
-            Temp1 = Temp1 - 128
+        If Month_Code > 127 Then
+            Month_Code = Month_Code - 128
             ORP_FLAG = 1
         End If
 
@@ -163,128 +163,128 @@ Partial Public Class Form1
         End If
 
         Day = CAL_DATES(11)
-        Temp1 = CAL_DATES(12)
+        Month_Code = CAL_DATES(12)
         Decade = CAL_DATES(13)
         Convert_Month()
         DO_CAL_100_BOX.Text = Day & "/" & Month & "/" & Decade
 
         Day = CAL_DATES(14)
-        Temp1 = CAL_DATES(15)
+        Month_Code = CAL_DATES(15)
         Decade = CAL_DATES(16)
         Convert_Month()
         DO_CAL_ZERO_BOX.Text = Day & "/" & Month & "/" & Decade
 
         Day = CAL_DATES(17)
-        Temp1 = CAL_DATES(18)
+        Month_Code = CAL_DATES(18)
         Decade = CAL_DATES(19)
         Convert_Month()
         EC_CAL_BOX.Text = Day & "/" & Month & "/" & Decade
 
         Day = CAL_DATES(20)
-        Temp1 = CAL_DATES(21)
+        Month_Code = CAL_DATES(21)
         Decade = CAL_DATES(22)
         Convert_Month()
         AUX1_P1.Text = Day & "/" & Month & "/" & Decade
 
         Day = CAL_DATES(23)
-        Temp1 = CAL_DATES(24)
+        Month_Code = CAL_DATES(24)
         Decade = CAL_DATES(25)
         Convert_Month()
         AUX1_P2.Text = Day & "/" & Month & "/" & Decade
 
         Day = CAL_DATES(26)
-        Temp1 = CAL_DATES(27)
+        Month_Code = CAL_DATES(27)
         Decade = CAL_DATES(28)
         Convert_Month()
         AUX1_P3.Text = Day & "/" & Month & "/" & Decade
 
         Day = CAL_DATES(29)
-        Temp1 = CAL_DATES(30)
+        Month_Code = CAL_DATES(30)
         Decade = CAL_DATES(31)
         Convert_Month()
         AUX2_P1.Text = Day & "/" & Month & "/" & Decade
 
         Day = CAL_DATES(32)
-        Temp1 = CAL_DATES(33)
+        Month_Code = CAL_DATES(33)
         Decade = CAL_DATES(34)
         Convert_Month()
         AUX2_P2.Text = Day & "/" & Month & "/" & Decade
 
         Day = CAL_DATES(35)
-        Temp1 = CAL_DATES(36)
+        Month_Code = CAL_DATES(36)
         Decade = CAL_DATES(37)
         Convert_Month()
         AUX2_P3.Text = Day & "/" & Month & "/" & Decade
 
         Day = CAL_DATES(38)
-        Temp1 = CAL_DATES(39)
+        Month_Code = CAL_DATES(39)
         Decade = CAL_DATES(40)
         Convert_Month()
         AUX3_P1.Text = Day & "/" & Month & "/" & Decade
 
         Day = CAL_DATES(41)
-        Temp1 = CAL_DATES(42)
+        Month_Code = CAL_DATES(42)
         Decade = CAL_DATES(43)
         Convert_Month()
         AUX3_P2.Text = Day & "/" & Month & "/" & Decade
 
         Day = CAL_DATES(44)
-        Temp1 = CAL_DATES(45)
+        Month_Code = CAL_DATES(45)
         Decade = CAL_DATES(46)
         Convert_Month()
         AUX3_P3.Text = Day & "/" & Month & "/" & Decade
 
         Day = CAL_DATES(47)
-        Temp1 = CAL_DATES(48)
+        Month_Code = CAL_DATES(48)
         Decade = CAL_DATES(49)
         Convert_Month()
         AUX4_P1.Text = Day & "/" & Month & "/" & Decade
 
         Day = CAL_DATES(50)
-        Temp1 = CAL_DATES(51)
+        Month_Code = CAL_DATES(51)
         Decade = CAL_DATES(52)
         Convert_Month()
         AUX4_P2.Text = Day & "/" & Month & "/" & Decade
 
         Day = CAL_DATES(53)
-        Temp1 = CAL_DATES(54)
+        Month_Code = CAL_DATES(54)
         Decade = CAL_DATES(55)
         Convert_Month()
         AUX4_P3.Text = Day & "/" & Month & "/" & Decade
 
         Day = CAL_DATES(56)
-        Temp1 = CAL_DATES(57)
+        Month_Code = CAL_DATES(57)
         Decade = CAL_DATES(58)
         Convert_Month()
         AUX5_P1.Text = Day & "/" & Month & "/" & Decade
 
         Day = CAL_DATES(59)
-        Temp1 = CAL_DATES(60)
+        Month_Code = CAL_DATES(60)
         Decade = CAL_DATES(61)
         Convert_Month()
         AUX5_P2.Text = Day & "/" & Month & "/" & Decade
 
         Day = CAL_DATES(62)
-        Temp1 = CAL_DATES(63)
+        Month_Code = CAL_DATES(63)
         Decade = CAL_DATES(64)
         Convert_Month()
         AUX5_P3.Text = Day & "/" & Month & "/" & Decade
 
         Day = CAL_DATES(65)
-        Temp1 = CAL_DATES(66)
+        Month_Code = CAL_DATES(66)
         Decade = CAL_DATES(67)
         Convert_Month()
         AUX6_P1.Text = Day & "/" & Month & "/" & Decade
 
         Day = CAL_DATES(68)
-        Temp1 = CAL_DATES(69)
+        Month_Code = CAL_DATES(69)
         Decade = CAL_DATES(70)
         Convert_Month()
         AUX6_P2.Text = Day & "/" & Month & "/" & Decade
 
 
         Day = CAL_DATES(71)
-        Temp1 = CAL_DATES(72)
+        Month_Code = CAL_DATES(72)
         Decade = CAL_DATES(73)
         Convert_Month()
         AUX6_P3.Text = Day & "/" & Month & "/" & Decade
@@ -947,19 +947,19 @@ skip_aqua_cal_dates:
         End If
 
         Day = CAL_DATES(19)
-        Temp1 = CAL_DATES(20)
+        Month_Code = CAL_DATES(20)
         Decade = CAL_DATES(21)
         Convert_Month()
         DO_CAL_100_BOX.Text = Day & "/" & Month & "/" & Decade
 
         Day = CAL_DATES(22)
-        Temp1 = CAL_DATES(23)
+        Month_Code = CAL_DATES(23)
         Decade = CAL_DATES(24)
         Convert_Month()
         DO_CAL_ZERO_BOX.Text = Day & "/" & Month & "/" & Decade
 
         Day = CAL_DATES(25)
-        Temp1 = CAL_DATES(26)
+        Month_Code = CAL_DATES(26)
         Decade = CAL_DATES(27)
         Convert_Month()
         EC_CAL_BOX.Text = Day & "/" & Month & "/" & Decade
@@ -971,19 +971,19 @@ skip_aqua_cal_dates:
         End If
 
         Day = CAL_DATES(1)
-        Temp1 = CAL_DATES(2)
+        Month_Code = CAL_DATES(2)
         Decade = CAL_DATES(3)
         Convert_Month()
         PH4_CAL_BOX.Text = Day & "/" & Month & "/" & Decade
 
         Day = CAL_DATES(7)
-        Temp1 = CAL_DATES(8)
+        Month_Code = CAL_DATES(8)
         Decade = CAL_DATES(9)
         Convert_Month()
         PH7_CAL_BOX.Text = Day & "/" & Month & "/" & Decade
 
         Day = CAL_DATES(10)
-        Temp1 = CAL_DATES(11)
+        Month_Code = CAL_DATES(11)
         Decade = CAL_DATES(12)
         Convert_Month()
         ORP_CAL_BOX.Text = Day & "/" & Month & "/" & Decade
@@ -1004,19 +1004,19 @@ skip_aqua_cal_dates:
         AUX1_CAL_VALUE_BOX.Visible = False
 
         Day = CAL_DATES(4)
-        Temp1 = CAL_DATES(5)
+        Month_Code = CAL_DATES(5)
         Decade = CAL_DATES(6)
         Convert_Month()
         AUX1_P1.Text = Day & "/" & Month & "/" & Decade
 
         Day = CAL_DATES(16)
-        Temp1 = CAL_DATES(17)
+        Month_Code = CAL_DATES(17)
         Decade = CAL_DATES(18)
         Convert_Month()
         AUX1_P2.Text = Day & "/" & Month & "/" & Decade
 
         Day = CAL_DATES(13)
-        Temp1 = CAL_DATES(14)
+        Month_Code = CAL_DATES(14)
         Decade = CAL_DATES(15)
         Convert_Month()
         AUX1_P3.Text = Day & "/" & Month & "/" & Decade

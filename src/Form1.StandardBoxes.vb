@@ -235,13 +235,13 @@ Partial Public Class Form1
         Warning_Box.ShowDialog()
         text_out = CStr(CInt(Warning_Box.DialogResult))
 
-        ' DialogResult 2 is Cancel. On Cancel, CALC and Depth_cal_flag_1 are left as they were and
+        ' DialogResult 2 is Cancel. On Cancel, CALC and Depth_Cal_Active are left as they were and
         ' STAB is not called.
         If text_out = 2 Then Exit Sub
         ' These two values are set only after the user confirms the warning, just before STAB
         ' runs.
         CALC = 233
-        Depth_cal_flag_1 = 1
+        Depth_Cal_Active = 1
 
         Call STAB()
 
