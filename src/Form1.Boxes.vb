@@ -504,9 +504,9 @@ Partial Public Class Form1
                 Cursor = Cursors.Arrow
                 Beep()
                 Warning_Box.ShowDialog()
-                text_out = Warning_Box.DialogResult
+                Warning_Answer = Warning_Box.DialogResult
                 ' Only Cancel keeps the connection. Any other dialog result goes on to disconnect.
-                If text_out = DialogResult.Cancel Then
+                If Warning_Answer = DialogResult.Cancel Then
                     'CANCEL, no dont go
                     Exit Sub
                 End If

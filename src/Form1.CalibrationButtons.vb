@@ -178,9 +178,9 @@ Partial Public Class Form1
         Me.Cursor = Cursors.Arrow
         Beep()
         Warning_Box.ShowDialog()
-        text_out = Warning_Box.DialogResult
-        ' DialogResult 2 is Cancel; at this point nothing has been stopped or sent.
-        If text_out = 2 Then Exit Sub 'cancel pressed
+        Warning_Answer = Warning_Box.DialogResult
+        ' On Cancel nothing has been stopped or sent yet.
+        If Warning_Answer = DialogResult.Cancel Then Exit Sub 'cancel pressed
         ' Errors from stopping the timer, closing the port and ending the log are ignored; only
         ' the exchange below jumps to io_error.
         On Error Resume Next 'shut up any errors

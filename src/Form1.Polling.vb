@@ -18,7 +18,7 @@ Partial Public Class Form1
     Dim AUX3_TYP As Integer
     Dim AUX3_GS As Single
     Dim Decade As String
-    Dim text_out As String
+    Dim Warning_Answer As DialogResult
     Dim xx As Single
     Dim yy As Single
     Dim Depth_Cal_Active As Integer
@@ -234,8 +234,8 @@ L1:
         Me.Cursor = Cursors.Arrow
         Beep()
         Warning_Box.ShowDialog()
-        text_out = Warning_Box.DialogResult
-        If text_out = vbCancel Then
+        Warning_Answer = Warning_Box.DialogResult
+        If Warning_Answer = DialogResult.Cancel Then
             'Cancel selected: change back to previous
             AUX_CHANGE_FLAG = 0
             ' With the flag at 0, this assignment re-fires the handler, which exits at once. The

@@ -14,10 +14,10 @@ Partial Public Class Form1
     Private Sub AUX1_TYPE_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles AUX1_TYPE.SelectedIndexChanged
         If AUX_CHANGE_FLAG = 0 Then Exit Sub
 
-        ' When Probe_type is 9, no dialog is shown and text_out is forced to 2 (the Cancel
-        ' result), so the selection is always put back.
+        ' When Probe_type is 9, no dialog is shown and Warning_Answer is forced to Cancel, so
+        ' the selection is always put back.
         If Probe_type = 9 Then
-            text_out = 2
+            Warning_Answer = DialogResult.Cancel
         Else
             Warning_Box.Text = "AUX Assignment warning!"
             Warning_Box.Label1.Text = "You are about to change this Socket Assignment" & vbCrLf & "which will also reset the calibration for this socket" & vbCrLf & "and halt the logging function." & vbCrLf & vbCrLf & "Are you sure?"
@@ -25,12 +25,12 @@ Partial Public Class Form1
             Beep()
             Warning_Box.ShowDialog()
 
-            ' DialogResult.Cancel is 2. Any other result goes on to apply the change.
-            text_out = Warning_Box.DialogResult
+            ' Any result other than Cancel goes on to apply the change.
+            Warning_Answer = Warning_Box.DialogResult
         End If
 
 
-        If text_out = 2 Then
+        If Warning_Answer = DialogResult.Cancel Then
             ' Setting SelectedIndex raises this handler again. Clearing the flag first makes that
             ' nested call exit at once.
             AUX_CHANGE_FLAG = 0
@@ -241,10 +241,10 @@ L2:
         Beep()
         Warning_Box.ShowDialog()
 
-        text_out = Warning_Box.DialogResult
+        Warning_Answer = Warning_Box.DialogResult
 
 
-        If text_out = 2 Then
+        If Warning_Answer = DialogResult.Cancel Then
             AUX_CHANGE_FLAG = 0
             AUX2_TYPE.SelectedIndex = AUX2_TYP
             AUX_CHANGE_FLAG = 1
@@ -292,10 +292,10 @@ L2:
         Beep()
         Warning_Box.ShowDialog()
 
-        text_out = Warning_Box.DialogResult
+        Warning_Answer = Warning_Box.DialogResult
 
 
-        If text_out = 2 Then
+        If Warning_Answer = DialogResult.Cancel Then
             AUX_CHANGE_FLAG = 0
             AUX4_TYPE.SelectedIndex = AUX4_TYP
             AUX_CHANGE_FLAG = 1
@@ -342,10 +342,10 @@ L2:
         Beep()
         Warning_Box.ShowDialog()
 
-        text_out = Warning_Box.DialogResult
+        Warning_Answer = Warning_Box.DialogResult
 
 
-        If text_out = 2 Then
+        If Warning_Answer = DialogResult.Cancel Then
             AUX_CHANGE_FLAG = 0
             AUX5_TYPE.SelectedIndex = AUX5_TYP
             AUX_CHANGE_FLAG = 1
@@ -393,10 +393,10 @@ L2:
         Beep()
         Warning_Box.ShowDialog()
 
-        text_out = Warning_Box.DialogResult
+        Warning_Answer = Warning_Box.DialogResult
 
 
-        If text_out = 2 Then
+        If Warning_Answer = DialogResult.Cancel Then
             AUX_CHANGE_FLAG = 0
             AUX6_TYPE.SelectedIndex = AUX6_TYP
             AUX_CHANGE_FLAG = 1

@@ -233,11 +233,10 @@ Partial Public Class Form1
         Me.Cursor = Cursors.Arrow
         Beep()
         Warning_Box.ShowDialog()
-        text_out = CStr(CInt(Warning_Box.DialogResult))
+        Warning_Answer = Warning_Box.DialogResult
 
-        ' DialogResult 2 is Cancel. On Cancel, CALC and Depth_Cal_Active are left as they were and
-        ' STAB is not called.
-        If text_out = 2 Then Exit Sub
+        ' On Cancel, CALC and Depth_Cal_Active are left as they were and STAB is not called.
+        If Warning_Answer = DialogResult.Cancel Then Exit Sub
         ' These two values are set only after the user confirms the warning, just before STAB
         ' runs.
         CALC = 233
