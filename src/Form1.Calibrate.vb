@@ -925,7 +925,7 @@ RESTART:
 ERR:
         On Error Resume Next
         Me.Cursor = Cursors.Arrow
-        CType(Error_box, Form).Text = "Communications Error!"
+        Error_box.Text = "Communications Error!"
         Error_box.Label1.Text = "There was a problem with the calibration request" & vbCrLf & vbCrLf & "Please try again"
 
         If SerialPort1.IsOpen Then
@@ -948,7 +948,7 @@ ERR:
 BAD_RANGE:
         On Error Resume Next
         Me.Cursor = Cursors.Arrow
-        CType(Error_box, Form).Text = "Calibration error!"
+        Error_box.Text = "Calibration error!"
         Error_box.Label1.Text = "The readings are outside the calibration limits" & vbCrLf & vbCrLf & "Check you are using the correct standard and try again"
 
         If CALC = 226 Then
@@ -973,7 +973,7 @@ BAD_RANGE:
 BAD_TEMP:
         On Error Resume Next
         Me.Cursor = Cursors.Arrow
-        CType(Error_box, Form).Text = "Calibration error!"
+        Error_box.Text = "Calibration error!"
         Error_box.Label1.Text = "The temperature is outside the calibration limits" & vbCrLf & vbCrLf & "Please investigate and try again"
 
         If P2_Flag = 1 Then
@@ -1003,7 +1003,7 @@ BAD_TEMP:
 DO_BAD:
         On Error Resume Next
         Me.Cursor = Cursors.Arrow
-        CType(Error_box, Form).Text = "Calibration error!"
+        Error_box.Text = "Calibration error!"
         Error_box.Label1.Text = "There is a problem with the DO sensor." & vbCrLf & vbCrLf & "Please investigate and try again"
         If SerialPort1.IsOpen Then
             SerialPort1.Close()
@@ -1107,15 +1107,12 @@ HARDCODE:
         End If
 
         If CALC = 216 Then
-            Cal_Rep = Cal_Rep
             Cal_Text = "Electrode output = " & Format(Cal_Rep, "0") & " mV"
         End If
         If CALC = 219 And Probe_type > 6 Then
-            Cal_Rep = Cal_Rep
             Cal_Text = "Electrode output = " & Format(Cal_Rep, "0") & " mV"
         End If
         If CALC > 236 Then
-            Cal_Rep = Cal_Rep
             Cal_Text = "Electrode output = " & Format(Cal_Rep, "0") & " mV"
         End If
 
@@ -1125,7 +1122,7 @@ HARDCODE:
             Cal_Text = "No individual electrode calibration reports are generated when using RapidCal"
         End If
 
-        CType(Error_box, Form).Text = "Calibration Complete!"
+        Error_box.Text = "Calibration Complete!"
         Error_box.Label1.Text = "Calibration complete" & vbCrLf & vbCrLf & Cal_Text
         Beep()
         Error_box.ShowDialog()

@@ -198,7 +198,7 @@ Partial Public Class Form1
         SerialPort1.DiscardOutBuffer()
         ' The command is one byte, so CALC must be 0 to 255; a larger value raises an overflow
         ' error, which lands in io_error.
-        Dim PC_SEND = New [Byte](0) {}
+        Dim PC_SEND(0) As Byte
         PC_SEND(0) = CALC
         SerialPort1.Write(PC_SEND, 0, 1)
         ' Any reply other than 221 counts as failure, and an exception from ReadByte, such as a
@@ -360,7 +360,7 @@ io_error:
         If Not SerialPort1.IsOpen Then SerialPort1.Open()
         SerialPort1.DiscardInBuffer() 'empty the buffers before we start
         SerialPort1.DiscardOutBuffer()
-        Dim PC_SEND = New [Byte](0) {}
+        Dim PC_SEND(0) As Byte
         PC_SEND(0) = CALC
         SerialPort1.Write(PC_SEND, 0, 1)
         CHK = SerialPort1.ReadByte

@@ -28,13 +28,13 @@ Partial Public Class Form1
         SaveFileDialog1.FileName = ""
         ' A CALC of exactly -10000 only changes the dialog title and beeps; the save still goes
         ' ahead.
-        If CALC = -10000.0# Then
+        If CALC = -10000 Then
             SaveFileDialog1.Title = "CALIBRATION DATA NOT SAVED!"
         Else
             SaveFileDialog1.Title = "Save calibration certificate"
         End If
 
-        If CALC = -10000.0# Then Beep()
+        If CALC = -10000 Then Beep()
 
         'Files of Type:
         SaveFileDialog1.Filter = "TXT Files (*.txt)|*.txt"
@@ -108,7 +108,7 @@ Partial Public Class Form1
         ' after it. Type 7 stops after EC, 2 and 8 after ORP, 3 and 9 after AUX1, 4 after AUX2 and
         ' 5 after AUX4. Every other value prints through AUX6. A new section has to be checked
         ' against each of these GoTo tests.
-        If Probe_type = 1.0# Then GoTo 50
+        If Probe_type = 1 Then GoTo 50
 
         ' Depth 1
         If Depth_Flag = 1 And depth_cal_flag = 1 Then
@@ -118,20 +118,20 @@ Partial Public Class Form1
             ' A value of -9999 in a *_REPORT variable marks a point with no value. It also decides
             ' the temperature and baro columns, so those print N/A even if their own variables
             ' hold numbers.
-            If depth_zero_cal_report = -9999.0# Then
+            If depth_zero_cal_report = -9999 Then
                 Print(1, "N/A")
             Else
                 ' "0.0" keeps one decimal, so 12.34 gives "12.3mV".
                 Print(1, Format(depth_zero_cal_report, "0.0") & "mV")
             End If
             Print(1, vbTab)
-            If depth_zero_cal_report = -9999.0# Then
+            If depth_zero_cal_report = -9999 Then
                 Print(1, "N/A")
             Else
                 Print(1, Format(depth_zero_cal_temp, "0.00") & "C")
             End If
             Print(1, vbTab)
-            If depth_zero_cal_report = -9999.0# Then
+            If depth_zero_cal_report = -9999 Then
                 Print(1, "N/A")
             Else
                 ' "000" rounds to a whole number with at least three digits, so 1013.4 gives
@@ -143,26 +143,26 @@ Partial Public Class Form1
         End If
 
         ' Depth 2 1 meter
-        If Depth_Flag = 1 And depth_cal_flag = 1 And Probe_type <> 6.0# Then
+        If Depth_Flag = 1 And depth_cal_flag = 1 And Probe_type <> 6 Then
             ' Probe type 6 gets the zero row but not the 1 meter row.
             Print(1, vbCrLf)
             Print(1, "Depth Sensor 1 meter Output")
             Print(1, vbTab)
 
 
-            If depth_1M_cal_report = -9999.0# Then
+            If depth_1M_cal_report = -9999 Then
                 Print(1, "N/A")
             Else
                 Print(1, Format(depth_1M_cal_report, "0.0") & "mV")
             End If
             Print(1, vbTab)
-            If depth_1M_cal_report = -9999.0# Then
+            If depth_1M_cal_report = -9999 Then
                 Print(1, "N/A")
             Else
                 Print(1, Format(depth_1M_cal_temp, "0.00") & "C")
             End If
             Print(1, vbTab)
-            If depth_1M_cal_report = -9999.0# Then
+            If depth_1M_cal_report = -9999 Then
                 Print(1, "N/A")
             Else
                 Print(1, Format(depth_1M_cal_baro, "000") & "mB")
@@ -175,13 +175,13 @@ Partial Public Class Form1
         Print(1, "DO Zero Output")
         Print(1, vbTab)
 
-        If DOZ_CAL_REPORT = -9999.0# Then
+        If DOZ_CAL_REPORT = -9999 Then
             Print(1, "N/A")
         Else
             Print(1, Format(DOZ_CAL_REPORT, "0.0") & "mV")
         End If
         Print(1, vbTab)
-        If DOZ_CAL_REPORT = -9999.0# Then
+        If DOZ_CAL_REPORT = -9999 Then
             Print(1, "N/A")
         Else
             Print(1, Format(DOZ_CAL_temp, "0.00") & "C")
@@ -189,7 +189,7 @@ Partial Public Class Form1
 
         Print(1, vbTab)
 
-        If DOZ_CAL_REPORT = -9999.0# Then
+        If DOZ_CAL_REPORT = -9999 Then
             Print(1, "N/A")
         Else
             Print(1, Format(DOZ_CAL_baro, "000") & "mB")
@@ -199,19 +199,19 @@ Partial Public Class Form1
         Print(1, vbCrLf)
         Print(1, "DO 100% Output")
         Print(1, vbTab)
-        If DO_CAL_REPORT = -9999.0# Then
+        If DO_CAL_REPORT = -9999 Then
             Print(1, "N/A")
         Else
             Print(1, Format(DO_CAL_REPORT, "0.0") & "mV")
         End If
         Print(1, vbTab)
-        If DO_CAL_REPORT = -9999.0# Then
+        If DO_CAL_REPORT = -9999 Then
             Print(1, "N/A")
         Else
             Print(1, Format(DO_CAL_temp, "0.00") & "C")
         End If
         Print(1, vbTab)
-        If DO_CAL_REPORT = -9999.0# Then
+        If DO_CAL_REPORT = -9999 Then
             Print(1, "N/A")
         Else
             Print(1, Format(DO_CAL_baro, "000") & "mB")
@@ -221,13 +221,13 @@ Partial Public Class Form1
         Print(1, vbCrLf)
         Print(1, "EC Cell Constant")
         Print(1, vbTab)
-        If EC_CAL_REPORT = -9999.0# Then
+        If EC_CAL_REPORT = -9999 Then
             Print(1, "N/A")
         Else
             Print(1, Format(EC_CAL_REPORT, "0.00"))
         End If
         Print(1, vbTab)
-        If EC_CAL_REPORT = -9999.0# Then
+        If EC_CAL_REPORT = -9999 Then
             Print(1, "N/A")
         Else
             Print(1, Format(EC_CAL_temp, "0.00") & "C")
@@ -237,18 +237,18 @@ Partial Public Class Form1
         ' the row stays at four fields.
         Print(1, "N/A")
 
-        If Probe_type = 7.0# Then GoTo 100
+        If Probe_type = 7 Then GoTo 100
 
         Print(1, vbCrLf)
         Print(1, "pH 7.00 Offset")
         Print(1, vbTab)
-        If PH7_CAL_REPORT = -9999.0# Then
+        If PH7_CAL_REPORT = -9999 Then
             Print(1, "N/A")
         Else
             Print(1, Format(PH7_CAL_REPORT, "0.0") & "mV")
         End If
         Print(1, vbTab)
-        If PH7_CAL_REPORT = -9999.0# Then
+        If PH7_CAL_REPORT = -9999 Then
             Print(1, "N/A")
         Else
             Print(1, Format(PH7_CAL_temp, "0.00") & "C")
@@ -259,7 +259,7 @@ Partial Public Class Form1
         Print(1, vbCrLf)
         Print(1, "pH 4.01 Swing")
         Print(1, vbTab)
-        If PH4_CAL_REPORT = -9999.0# Then
+        If PH4_CAL_REPORT = -9999 Then
             Print(1, "N/A")
         Else
             ' "00.0" pads to two integer digits, so 5.9 gives "05.9mV/pH" and 59.2 gives
@@ -267,7 +267,7 @@ Partial Public Class Form1
             Print(1, Format(PH4_CAL_REPORT, "00.0") & "mV/pH")
         End If
         Print(1, vbTab)
-        If PH4_CAL_REPORT = -9999.0# Then
+        If PH4_CAL_REPORT = -9999 Then
             Print(1, "N/A")
         Else
             Print(1, Format(PH4_CAL_temp, "0.00") & "C")
@@ -278,17 +278,17 @@ Partial Public Class Form1
 
         ' Types above 7 skip the pH 10.00 row. Type 7 never reaches this test because it stops
         ' after EC, and type 1 skips the whole pH section.
-        If Probe_type <= 7.0# Then
+        If Probe_type <= 7 Then
             Print(1, vbCrLf)
             Print(1, "pH 10.00 Swing")
             Print(1, vbTab)
-            If PH10_CAL_REPORT = -9999.0# Then
+            If PH10_CAL_REPORT = -9999 Then
                 Print(1, "N/A")
             Else
                 Print(1, Format(PH10_CAL_REPORT, "0.0") & "mV/pH")
             End If
             Print(1, vbTab)
-            If PH10_CAL_REPORT = -9999.0# Then
+            If PH10_CAL_REPORT = -9999 Then
                 Print(1, "N/A")
             Else
                 Print(1, Format(PH10_CAL_temp, "0.00") & "C")
@@ -300,7 +300,7 @@ Partial Public Class Form1
         Print(1, vbCrLf)
         Print(1, "ORP Offset")
         Print(1, vbTab)
-        If ORP_CAL_REPORT = -9999.0# Then
+        If ORP_CAL_REPORT = -9999 Then
             Print(1, "N/A")
         Else
             ' The spaces in "  0.0" and " 0.00" are literal, so these values are written with
@@ -308,7 +308,7 @@ Partial Public Class Form1
             Print(1, Format(ORP_CAL_REPORT, "  0.0") & "mV")
         End If
         Print(1, vbTab)
-        If ORP_CAL_REPORT = -9999.0# Then
+        If ORP_CAL_REPORT = -9999 Then
             Print(1, "N/A")
         Else
             Print(1, Format(ORP_CAL_temp, " 0.00") & "C")
@@ -316,7 +316,7 @@ Partial Public Class Form1
         Print(1, vbTab)
         Print(1, "N/A")
 
-        If Probe_type = 2.0# Or Probe_type = 8.0# Then GoTo 100
+        If Probe_type = 2 Or Probe_type = 8 Then GoTo 100
 
         ' AUX1 ' 
 50:     Print(1, vbCrLf)
@@ -324,14 +324,14 @@ Partial Public Class Form1
         ' line separates the AUX blocks.
         Print(1, AUX1_TYPE.Text & " Point 1")
         Print(1, vbTab)
-        If AUX1_P1_CAL_REPORT = -9999.0# Then
+        If AUX1_P1_CAL_REPORT = -9999 Then
             Print(1, "N/A")
         Else
             ' AUX values use "0", a whole number of millivolts, so 12.6 gives "13mV".
             Print(1, Format(AUX1_P1_CAL_REPORT, "0") & "mV")
         End If
         Print(1, vbTab)
-        If AUX1_P1_CAL_REPORT = -9999.0# Then
+        If AUX1_P1_CAL_REPORT = -9999 Then
             Print(1, "N/A")
         Else
             Print(1, Format(AUX1_P1_CAL_temp, "0.00") & "C")
@@ -345,18 +345,18 @@ Partial Public Class Form1
         Print(1, vbTab)
         ' When P2 is -9999 only N/A is written, and neither branch below prints, so the row keeps
         ' four fields.
-        If AUX1_P2_CAL_REPORT = -9999.0# Then Print(1, "N/A")
-        If AUX1_P2_CAL_REPORT <> -9999.0# And AUX1_TYP < 6 Then
+        If AUX1_P2_CAL_REPORT = -9999 Then Print(1, "N/A")
+        If AUX1_P2_CAL_REPORT <> -9999 And AUX1_TYP < 6 Then
             ' For example, P1 = 12.4 and P2 = 71.0 give CALC2 = 58.6, written as "59mV". CALC2 is
             ' reused by every AUX block.
             CALC2 = AUX1_P2_CAL_REPORT - AUX1_P1_CAL_REPORT
             Print(1, Format(CALC2, "0") & "mV")
         End If
-        If AUX1_P2_CAL_REPORT <> -9999.0# And AUX1_TYP > 5 Then
+        If AUX1_P2_CAL_REPORT <> -9999 And AUX1_TYP > 5 Then
             Print(1, Format(AUX1_P2_CAL_REPORT, "0") & "mV")
         End If
         Print(1, vbTab)
-        If AUX1_P2_CAL_REPORT = -9999.0# Then
+        If AUX1_P2_CAL_REPORT = -9999 Then
             Print(1, "N/A")
         Else
             Print(1, Format(AUX1_P2_CAL_temp, "0.00") & "C")
@@ -369,13 +369,13 @@ Partial Public Class Form1
         If AUX1_TYP < 7 Then
             Print(1, AUX1_TYPE.Text & " Point 3")
             Print(1, vbTab)
-            If AUX1_P3_CAL_REPORT = -9999.0# Then
+            If AUX1_P3_CAL_REPORT = -9999 Then
                 Print(1, "N/A")
             Else
                 Print(1, Format(AUX1_P3_CAL_REPORT, "0") & "mV")
             End If
             Print(1, vbTab)
-            If AUX1_P3_CAL_REPORT = -9999.0# Then
+            If AUX1_P3_CAL_REPORT = -9999 Then
                 Print(1, "N/A")
             Else
                 Print(1, Format(AUX1_P3_CAL_temp, "0.00") & "C")
@@ -384,20 +384,20 @@ Partial Public Class Form1
             Print(1, "N/A")
             Print(1, vbCrLf)
         End If
-        If Probe_type = 3.0# Or Probe_type = 9.0# Then GoTo 100
+        If Probe_type = 3 Or Probe_type = 9 Then GoTo 100
 
-        If Probe_type = 1.0# Then GoTo 100
+        If Probe_type = 1 Then GoTo 100
         ' AUX2 
         Print(1, vbCrLf)
         Print(1, AUX2_TYPE.Text & " Point 1")
         Print(1, vbTab)
-        If AUX2_P1_CAL_REPORT = -9999.0# Then
+        If AUX2_P1_CAL_REPORT = -9999 Then
             Print(1, "N/A")
         Else
             Print(1, Format(AUX2_P1_CAL_REPORT, "0") & "mV")
         End If
         Print(1, vbTab)
-        If AUX2_P1_CAL_REPORT = -9999.0# Then
+        If AUX2_P1_CAL_REPORT = -9999 Then
             Print(1, "N/A")
         Else
             Print(1, Format(AUX2_P1_CAL_temp, "0.00") & "C")
@@ -407,17 +407,17 @@ Partial Public Class Form1
         Print(1, vbCrLf)
         If AUX2_TYP < 6 Then Print(1, AUX2_TYPE.Text & " Swing") Else Print(1, AUX2_TYPE.Text & " Point 2")
         Print(1, vbTab)
-        If AUX2_P2_CAL_REPORT = -9999.0# Then Print(1, "N/A")
-        If AUX2_P2_CAL_REPORT <> -9999.0# And AUX2_TYP < 6 Then
+        If AUX2_P2_CAL_REPORT = -9999 Then Print(1, "N/A")
+        If AUX2_P2_CAL_REPORT <> -9999 And AUX2_TYP < 6 Then
             CALC2 = AUX2_P2_CAL_REPORT - AUX2_P1_CAL_REPORT
             Print(1, Format(CALC2, "0") & "mV")
 
         End If
-        If AUX2_P2_CAL_REPORT <> -9999.0# And AUX2_TYP > 5 Then
+        If AUX2_P2_CAL_REPORT <> -9999 And AUX2_TYP > 5 Then
             Print(1, Format(AUX2_P2_CAL_REPORT, "0") & "mV")
         End If
         Print(1, vbTab)
-        If AUX2_P2_CAL_REPORT = -9999.0# Then
+        If AUX2_P2_CAL_REPORT = -9999 Then
             Print(1, "N/A")
         Else
             Print(1, Format(AUX2_P2_CAL_temp, "0.00") & "C")
@@ -428,13 +428,13 @@ Partial Public Class Form1
         If AUX2_TYP < 7 Then
             Print(1, AUX2_TYPE.Text & " Point 3")
             Print(1, vbTab)
-            If AUX2_P3_CAL_REPORT = -9999.0# Then
+            If AUX2_P3_CAL_REPORT = -9999 Then
                 Print(1, "N/A")
             Else
                 Print(1, Format(AUX2_P3_CAL_REPORT, "0") & "mV")
             End If
             Print(1, vbTab)
-            If AUX2_P3_CAL_REPORT = -9999.0# Then
+            If AUX2_P3_CAL_REPORT = -9999 Then
                 Print(1, "N/A")
             Else
                 Print(1, Format(AUX2_P3_CAL_temp, "0.00") & "C")
@@ -443,19 +443,19 @@ Partial Public Class Form1
             Print(1, "N/A")
             Print(1, vbCrLf)
         End If
-        If Probe_type = 4.0# Then GoTo 100
+        If Probe_type = 4 Then GoTo 100
 
         ' AUX3 ' 
         Print(1, vbCrLf)
         Print(1, AUX3_TYPE.Text & " Point 1")
         Print(1, vbTab)
-        If AUX3_P1_CAL_REPORT = -9999.0# Then
+        If AUX3_P1_CAL_REPORT = -9999 Then
             Print(1, "N/A")
         Else
             Print(1, Format(AUX3_P1_CAL_REPORT, "0") & "mV")
         End If
         Print(1, vbTab)
-        If AUX3_P1_CAL_REPORT = -9999.0# Then
+        If AUX3_P1_CAL_REPORT = -9999 Then
             Print(1, "N/A")
         Else
             Print(1, Format(AUX3_P1_CAL_temp, "0.00") & "C")
@@ -465,18 +465,18 @@ Partial Public Class Form1
         Print(1, vbCrLf)
         If AUX3_TYP < 6 Then Print(1, AUX3_TYPE.Text & " Swing") Else Print(1, AUX3_TYPE.Text & " Point 2")
         Print(1, vbTab)
-        If AUX3_P2_CAL_REPORT = -9999.0# Then Print(1, "N/A")
-        If AUX3_P2_CAL_REPORT <> -9999.0# And AUX3_TYP < 6 Then
+        If AUX3_P2_CAL_REPORT = -9999 Then Print(1, "N/A")
+        If AUX3_P2_CAL_REPORT <> -9999 And AUX3_TYP < 6 Then
             CALC2 = AUX3_P2_CAL_REPORT - AUX3_P1_CAL_REPORT
             Print(1, Format(CALC2, "0") & "mV")
         End If
 
 
-        If AUX3_P2_CAL_REPORT <> -9999.0# And AUX3_TYP > 5 Then
+        If AUX3_P2_CAL_REPORT <> -9999 And AUX3_TYP > 5 Then
             Print(1, Format(AUX3_P2_CAL_REPORT, "0") & "mV")
         End If
         Print(1, vbTab)
-        If AUX3_P2_CAL_REPORT = -9999.0# Then
+        If AUX3_P2_CAL_REPORT = -9999 Then
             Print(1, "N/A")
         Else
             Print(1, Format(AUX3_P2_CAL_temp, "0.00") & "C")
@@ -487,13 +487,13 @@ Partial Public Class Form1
         If AUX3_TYP < 7 Then
             Print(1, AUX3_TYPE.Text & " Point 3")
             Print(1, vbTab)
-            If AUX3_P3_CAL_REPORT = -9999.0# Then
+            If AUX3_P3_CAL_REPORT = -9999 Then
                 Print(1, "N/A")
             Else
                 Print(1, Format(AUX3_P3_CAL_REPORT, "0") & "mV")
             End If
             Print(1, vbTab)
-            If AUX3_P3_CAL_REPORT = -9999.0# Then
+            If AUX3_P3_CAL_REPORT = -9999 Then
                 Print(1, "N/A")
             Else
                 Print(1, Format(AUX3_P3_CAL_temp, "0.00") & "C")
@@ -508,13 +508,13 @@ Partial Public Class Form1
         Print(1, vbCrLf)
         Print(1, AUX4_TYPE.Text & " Point 1")
         Print(1, vbTab)
-        If AUX4_P1_CAL_REPORT = -9999.0# Then
+        If AUX4_P1_CAL_REPORT = -9999 Then
             Print(1, "N/A")
         Else
             Print(1, Format(AUX4_P1_CAL_REPORT, "0") & "mV")
         End If
         Print(1, vbTab)
-        If AUX4_P1_CAL_REPORT = -9999.0# Then
+        If AUX4_P1_CAL_REPORT = -9999 Then
             Print(1, "N/A")
         Else
             Print(1, Format(AUX4_P1_CAL_temp, "0.00") & "C")
@@ -524,16 +524,16 @@ Partial Public Class Form1
         Print(1, vbCrLf)
         If AUX4_TYP < 6 Then Print(1, AUX4_TYPE.Text & " Swing") Else Print(1, AUX4_TYPE.Text & " Point 2")
         Print(1, vbTab)
-        If AUX4_P2_CAL_REPORT = -9999.0# Then Print(1, "N/A")
-        If AUX4_P2_CAL_REPORT <> -9999.0# And AUX4_TYP < 6 Then
+        If AUX4_P2_CAL_REPORT = -9999 Then Print(1, "N/A")
+        If AUX4_P2_CAL_REPORT <> -9999 And AUX4_TYP < 6 Then
             CALC2 = AUX4_P2_CAL_REPORT - AUX4_P1_CAL_REPORT
             Print(1, Format(CALC2, "0") & "mV")
         End If
-        If AUX4_P2_CAL_REPORT <> -9999.0# And AUX4_TYP > 5 Then
+        If AUX4_P2_CAL_REPORT <> -9999 And AUX4_TYP > 5 Then
             Print(1, Format(AUX4_P2_CAL_REPORT, "0") & "mV")
         End If
         Print(1, vbTab)
-        If AUX4_P2_CAL_REPORT = -9999.0# Then
+        If AUX4_P2_CAL_REPORT = -9999 Then
             Print(1, "N/A")
         Else
             Print(1, Format(AUX4_P2_CAL_temp, "0.00") & "C")
@@ -544,13 +544,13 @@ Partial Public Class Form1
         If AUX4_TYP < 7 Then
             Print(1, AUX4_TYPE.Text & " Point 3")
             Print(1, vbTab)
-            If AUX4_P3_CAL_REPORT = -9999.0# Then
+            If AUX4_P3_CAL_REPORT = -9999 Then
                 Print(1, "N/A")
             Else
                 Print(1, Format(AUX4_P3_CAL_REPORT, "0") & "mV")
             End If
             Print(1, vbTab)
-            If AUX4_P3_CAL_REPORT = -9999.0# Then
+            If AUX4_P3_CAL_REPORT = -9999 Then
                 Print(1, "N/A")
             Else
                 Print(1, Format(AUX4_P3_CAL_temp, "0.00") & "C")
@@ -560,19 +560,19 @@ Partial Public Class Form1
             Print(1, vbCrLf)
         End If
 
-        If Probe_type = 5.0# Then GoTo 100
+        If Probe_type = 5 Then GoTo 100
 
         ' AUX5  
         Print(1, vbCrLf)
         Print(1, AUX5_TYPE.Text & " Point 1")
         Print(1, vbTab)
-        If AUX5_P1_CAL_REPORT = -9999.0# Then
+        If AUX5_P1_CAL_REPORT = -9999 Then
             Print(1, "N/A")
         Else
             Print(1, Format(AUX5_P1_CAL_REPORT, "0") & "mV")
         End If
         Print(1, vbTab)
-        If AUX5_P1_CAL_REPORT = -9999.0# Then
+        If AUX5_P1_CAL_REPORT = -9999 Then
             Print(1, "N/A")
         Else
             Print(1, Format(AUX5_P1_CAL_temp, "0.00") & "C")
@@ -582,16 +582,16 @@ Partial Public Class Form1
         Print(1, vbCrLf)
         If AUX5_TYP < 6 Then Print(1, AUX5_TYPE.Text & " Swing") Else Print(1, AUX5_TYPE.Text & " Point 2")
         Print(1, vbTab)
-        If AUX5_P2_CAL_REPORT = -9999.0# Then Print(1, "N/A")
-        If AUX5_P2_CAL_REPORT <> -9999.0# And AUX5_TYP < 6 Then
+        If AUX5_P2_CAL_REPORT = -9999 Then Print(1, "N/A")
+        If AUX5_P2_CAL_REPORT <> -9999 And AUX5_TYP < 6 Then
             CALC2 = AUX5_P2_CAL_REPORT - AUX5_P1_CAL_REPORT
             Print(1, Format(CALC2, "0") & "mV")
         End If
-        If AUX5_P2_CAL_REPORT <> -9999.0# And AUX5_TYP > 5 Then
+        If AUX5_P2_CAL_REPORT <> -9999 And AUX5_TYP > 5 Then
             Print(1, Format(AUX5_P2_CAL_REPORT, "0") & "mV")
         End If
         Print(1, vbTab)
-        If AUX5_P2_CAL_REPORT = -9999.0# Then
+        If AUX5_P2_CAL_REPORT = -9999 Then
             Print(1, "N/A")
         Else
             Print(1, Format(AUX5_P2_CAL_temp, "0.00") & "C")
@@ -602,13 +602,13 @@ Partial Public Class Form1
         If AUX5_TYP < 7 Then
             Print(1, AUX5_TYPE.Text & " Point 3")
             Print(1, vbTab)
-            If AUX5_P3_CAL_REPORT = -9999.0# Then
+            If AUX5_P3_CAL_REPORT = -9999 Then
                 Print(1, "N/A")
             Else
                 Print(1, Format(AUX5_P3_CAL_REPORT, "0") & "mV")
             End If
             Print(1, vbTab)
-            If AUX5_P3_CAL_REPORT = -9999.0# Then
+            If AUX5_P3_CAL_REPORT = -9999 Then
                 Print(1, "N/A")
             Else
                 Print(1, Format(AUX5_P3_CAL_temp, "0.00") & "C")
@@ -622,13 +622,13 @@ Partial Public Class Form1
         Print(1, vbCrLf)
         Print(1, AUX6_TYPE.Text & " Point 1")
         Print(1, vbTab)
-        If AUX6_P1_CAL_REPORT = -9999.0# Then
+        If AUX6_P1_CAL_REPORT = -9999 Then
             Print(1, "N/A")
         Else
             Print(1, Format(AUX6_P1_CAL_REPORT, "0") & "mV")
         End If
         Print(1, vbTab)
-        If AUX6_P1_CAL_REPORT = -9999.0# Then
+        If AUX6_P1_CAL_REPORT = -9999 Then
             Print(1, "N/A")
         Else
             Print(1, Format(AUX6_P1_CAL_temp, "0.00") & "C")
@@ -638,16 +638,16 @@ Partial Public Class Form1
         Print(1, vbCrLf)
         If AUX6_TYP < 6 Then Print(1, AUX6_TYPE.Text & " Swing") Else Print(1, AUX6_TYPE.Text & " Point 2")
         Print(1, vbTab)
-        If AUX6_P2_CAL_REPORT = -9999.0# Then Print(1, "N/A")
-        If AUX6_P2_CAL_REPORT <> -9999.0# And AUX6_TYP < 6 Then
+        If AUX6_P2_CAL_REPORT = -9999 Then Print(1, "N/A")
+        If AUX6_P2_CAL_REPORT <> -9999 And AUX6_TYP < 6 Then
             CALC2 = AUX6_P2_CAL_REPORT - AUX6_P1_CAL_REPORT
             Print(1, Format(CALC2, "0") & "mV")
         End If
-        If AUX6_P2_CAL_REPORT <> -9999.0# And AUX6_TYP > 5 Then
+        If AUX6_P2_CAL_REPORT <> -9999 And AUX6_TYP > 5 Then
             Print(1, Format(AUX6_P2_CAL_REPORT, "0") & "mV")
         End If
         Print(1, vbTab)
-        If AUX6_P2_CAL_REPORT = -9999.0# Then
+        If AUX6_P2_CAL_REPORT = -9999 Then
             Print(1, "N/A")
         Else
             Print(1, Format(AUX6_P2_CAL_temp, "0.00") & "C")
@@ -658,13 +658,13 @@ Partial Public Class Form1
         If AUX6_TYP < 7 Then
             Print(1, AUX6_TYPE.Text & " Point 3")
             Print(1, vbTab)
-            If AUX6_P3_CAL_REPORT = -9999.0# Then
+            If AUX6_P3_CAL_REPORT = -9999 Then
                 Print(1, "N/A")
             Else
                 Print(1, Format(AUX6_P3_CAL_REPORT, "0") & "mV")
             End If
             Print(1, vbTab)
-            If AUX6_P3_CAL_REPORT = -9999.0# Then
+            If AUX6_P3_CAL_REPORT = -9999 Then
                 Print(1, "N/A")
             Else
                 Print(1, Format(AUX6_P3_CAL_temp, "0.00") & "C")

@@ -76,7 +76,7 @@ Partial Public Class Form1
         If (Probe_type < 7) Then
             ' E.g. Data(7)=1, Data(2)=44 gives 300 / 10 = 30.0 C, or 3.00 when PROBE_SW is above
             ' 0.
-            Temp = CType((((Data(7) * 256 + Data(2)) / 10)), Single)
+            Temp = (Data(7) * 256 + Data(2)) / 10
             'DIVIDE AGAIN IF SW9 IS ON
             If (PROBE_SW > 0) Then Temp = Temp / 10
             If (Neg_Flag = 1) Then Temp = Temp * (-1)
@@ -84,7 +84,7 @@ Partial Public Class Form1
 
         'IF THIS IS VERSION 5.0 OR HIGHER - THEN DIVIDE THE TEMP REGISTER BY 10
         If Probe_type > 6 Then
-            Temp = CType(((Data(8) * 256 + Data(2)) / 10), Single)
+            Temp = (Data(8) * 256 + Data(2)) / 10
             'DIVIDE AGAIN IF SW9 IS ON
             If (PROBE_SW > 0) Then Temp = Temp / 10
             If (Neg_Flag = 1) Then Temp = Temp * (-1)
@@ -109,7 +109,7 @@ Partial Public Class Form1
         'CONVERT C-F FOR ALOG OUTPUT
         TEMP_OUT = Temp
 
-        If (F_TEMP_BUTTON.Checked = True) Then TEMP_OUT = CType(((Temp * 1.8) + 32.0), Single)
+        If (F_TEMP_BUTTON.Checked = True) Then TEMP_OUT = (Temp * 1.8) + 32.0
 
         'SHOW TEMP TREND ON THE SCREEN
         If (Temp_trend = 0) Then TEMP_BOX.BackColor = Color.LightGreen
@@ -170,8 +170,8 @@ Partial Public Class Form1
         EC_25 = EC / (((Temp - 25.0) * 0.0191) + 1.0)
         EC_20 = EC / (((Temp - 20.0) * 0.0191) + 1.0)
         If (SC_35_FLAG = 1) Then EC_25 = EC / (((Temp - 25.0) * 0.0181) + 1.0)
-        If (EC_TEMP.SelectedIndex = 0) Then EC = CType(EC_25, Single)
-        If (EC_TEMP.SelectedIndex = 1) Then EC = CType(EC_20, Single)
+        If (EC_TEMP.SelectedIndex = 0) Then EC = EC_25
+        If (EC_TEMP.SelectedIndex = 1) Then EC = EC_20
 JUMP1:
         If (EC_STD_BOX.SelectedIndex = 3) Then CHECK_EC_STD()
         If (Neg_Flag = 0) Then EC_BOX.Text = Format(EC, "###,##0") + " uS/cm"
@@ -204,7 +204,7 @@ JUMP1:
 
         If (EC > 0) And (depth_cal_flag = 0) Then BARO_LABEL.Text = "Set Current Baro:" : Baro_Box.Enabled = True
 JUMP6:
-        Baro = CType(Baro_Box.Value, Single)
+        Baro = Baro_Box.Value
         ' Salinity always uses EC_25 against the sea-water reference, even when EC_20 is the value
         ' displayed.
         SAL_ratio = EC_25 / Sal_Sea_EC25
@@ -225,7 +225,7 @@ JUMP6:
 
         ' Depth is the raw reading less offset and barometer, times 100, over g times the density
         ' from above. E.g. 100 counts above Baro at C = 1000 gives 10000 / 9810 = 1.019 m.
-        Depth = CType((((Raw_Depth - Depth_Offset - Baro) * 100) / (9.81 * C)), Single)
+        Depth = ((Raw_Depth - Depth_Offset - Baro) * 100) / (9.81 * C)
         D_T4 = D_T3
         D_T3 = D_T2
         D_T2 = D_T1
@@ -291,7 +291,7 @@ JUMP5:
         DO_T4 = DO_T3
         DO_T3 = DO_T2
         DO_T2 = DO_T1
-        DO_T1 = CType(DOPC, Single)
+        DO_T1 = DOPC
 
         DO_trend = 0
         ' The DO trend is judged on %Sat within 1 point, not on mg/L.
@@ -322,7 +322,7 @@ JUMP2:
             ' The mask &H3F also clears bit 6 along with the range bit 7. E.g. Data(4)=2,
             ' Data(10)=188 gives 700 / 100 = 7.00.
             Data(4) = Data(4) And &H3F
-            PH = CType(((Data(4) * 256 + Data(10)) / 100), Single)
+            PH = (Data(4) * 256 + Data(10)) / 100
         End If
 
         If Probe_type > 6 Then
@@ -330,7 +330,7 @@ JUMP2:
             PH_trend = 1
             If ((Data(4) And &H80) <> 0) Then PH_RANGE_FLAG = 1
             Data(4) = Data(4) And &H3F
-            PH = CType(((Data(4) * 256 + Data(12)) / 100), Single)
+            PH = (Data(4) * 256 + Data(12)) / 100
         End If
 
 
@@ -339,7 +339,7 @@ JUMP2:
             Neg_Flag = 0
             If ((Data(11) And &H80) <> 0) Then Neg_Flag = 1
             Data(11) = Data(11) And &H7F
-            MV = CType(((Data(11) * 256 + Data(5)) / 10), Single)
+            MV = (Data(11) * 256 + Data(5)) / 10
             If (Neg_Flag = 1) Then MV = MV * (-1)
 
         End If
@@ -349,7 +349,7 @@ JUMP2:
             Neg_Flag = 0
             If ((Data(13) And &H80) <> 0) Then Neg_Flag = 1
             Data(13) = Data(13) And &H7F
-            MV = CType(((Data(13) * 256 + Data(5)) / 10), Single)
+            MV = (Data(13) * 256 + Data(5)) / 10
             If (Neg_Flag = 1) Then MV = MV * (-1)
 
         End If
@@ -391,7 +391,7 @@ JUMP3:
         ORP_T2 = ORP_T1
         ' History is stored with 2000 added. The comparisons below add the same amount, so the 1
         ' mV band is unchanged.
-        ORP_T1 = CType((ORP + 2000), Single)
+        ORP_T1 = ORP + 2000
 
         ORP_trend = 0
 
@@ -447,8 +447,8 @@ JUMP3:
         ' Turbidity is published as AUX1. Type 9 stops here; other types overwrite AUX1 from the
         ' extended registers below.
         AUX1_Units = "NTU"
-        AUX1 = CType(TURB, Double)
-        AUX1_TREND = CInt(Turb_Trend)
+        AUX1 = TURB
+        AUX1_TREND = Turb_Trend
         AUX_CHANGE_FLAG = 1
 
         'AND DO NOT PROCESS AUXILIARY INPUTS

@@ -147,7 +147,7 @@ Partial Public Class Form1
 
             ' If ReadByte throws, control goes to L2. Any reply other than 0xDA falls through to
             ' L2 as well.
-            CHK = (SerialPort1.ReadByte)
+            CHK = SerialPort1.ReadByte
 
 
             If CHK = &HDA Then
@@ -172,7 +172,7 @@ Partial Public Class Form1
             NAMEbuffer7(0) = &HDA  'Change Aux
             SerialPort1.Write(NAMEbuffer7, 0, 1)
 
-            CHK = (SerialPort1.ReadByte)
+            CHK = SerialPort1.ReadByte
 
             If CHK = &HDA Then
 
@@ -201,7 +201,7 @@ Partial Public Class Form1
                 NAMEbuffer6(0) = AUX6_SEND 'RREMEMBER AUX SOCKET ASSIGNMENT BUTTON, SET TOO MANY
                 SerialPort1.Write(NAMEbuffer6, 0, 1)
 
-                CHK = (SerialPort1.ReadByte)
+                CHK = SerialPort1.ReadByte
 
                 If CHK = &HDA Then
                     If SerialPort1.IsOpen Then SerialPort1.Close()
@@ -534,7 +534,7 @@ L1:
         ' written every fifth call. A rate of 2 or less writes a row on every call.
         log_count = log_count + 2
 
-        log_rate = (Logging_rate.Value)
+        log_rate = Logging_rate.Value
 
         If log_count < log_rate Then GoTo L1
 
@@ -547,7 +547,7 @@ L0:     log_count = 0
         Print(1, d.ToLongTimeString)
         Print(1, Chr(9))
 
-        Print(1, Format((TEMP_OUT), "0.00") & Chr(9))
+        Print(1, Format(TEMP_OUT, "0.00") & Chr(9))
 
         If Depth_Flag = 1 Then Print(1, DEPTH_BOX.Text & Chr(9))
         If Probe_type <> 1 Then Print(1, CStr(Baro_Box.Value) & Chr(9))
@@ -557,40 +557,40 @@ L0:     log_count = 0
             If PH_RANGE_FLAG = 1 Then
                 Print(1, Chr(9))
             Else
-                Print(1, Format((PH), "00.00") & Chr(9))
+                Print(1, Format(PH, "00.00") & Chr(9))
             End If
 
             If PH_RANGE_FLAG = 1 Then
                 Print(1, Chr(9))
             Else
-                Print(1, Format((MV), "0.0") & Chr(9))
+                Print(1, Format(MV, "0.0") & Chr(9))
             End If
             Print(1, CStr(ORP) & Chr(9))
         End If
 
         If Probe_type <> 1 Then
-            Print(1, Format((DOX), "0.00") & Chr(9))
-            Print(1, Format((DOPC), "0.0") & Chr(9))
-            Print(1, Format((EC), "0") & Chr(9))
-            Print(1, Format((SAL), "0.000") & Chr(9))
-            Print(1, Format((SSG), "0.000") & Chr(9))
+            Print(1, Format(DOX, "0.00") & Chr(9))
+            Print(1, Format(DOPC, "0.0") & Chr(9))
+            Print(1, Format(EC, "0") & Chr(9))
+            Print(1, Format(SAL, "0.000") & Chr(9))
+            Print(1, Format(SSG, "0.000") & Chr(9))
         End If
 
         ' A value of -9999 marks a missing reading. It is written as an empty cell so the column
         ' count stays fixed.
-        If AUX1_TYP > 0 And AUX1 > -9999 Then Print(1, Format((AUX1), "0.00") & Chr(9))
+        If AUX1_TYP > 0 And AUX1 > -9999 Then Print(1, Format(AUX1, "0.00") & Chr(9))
         If AUX1_TYP > 0 And AUX1 = -9999 Then Print(1, Chr(9))
-        If AUX2_TYP > 0 And AUX2 > -9999 Then Print(1, Format((AUX2), "0.00") & Chr(9))
+        If AUX2_TYP > 0 And AUX2 > -9999 Then Print(1, Format(AUX2, "0.00") & Chr(9))
         If AUX2_TYP > 0 And AUX2 = -9999 Then Print(1, Chr(9))
-        If AUX3_TYP > 0 And AUX3 > -9999 Then Print(1, Format((AUX3), "0.00") & Chr(9))
+        If AUX3_TYP > 0 And AUX3 > -9999 Then Print(1, Format(AUX3, "0.00") & Chr(9))
         If AUX3_TYP > 0 And AUX3 = -9999 Then Print(1, Chr(9))
-        If AUX4_TYP > 0 And AUX4 > -9999 Then Print(1, Format((AUX4), "0.00") & Chr(9))
+        If AUX4_TYP > 0 And AUX4 > -9999 Then Print(1, Format(AUX4, "0.00") & Chr(9))
         If AUX4_TYP > 0 And AUX4 = -9999 Then Print(1, Chr(9))
-        If AUX5_TYP > 0 And AUX5 > -9999 Then Print(1, Format((AUX5), "0.00") & Chr(9))
+        If AUX5_TYP > 0 And AUX5 > -9999 Then Print(1, Format(AUX5, "0.00") & Chr(9))
         If AUX5_TYP > 0 And AUX5 = -9999 Then Print(1, Chr(9))
-        If AUX6_TYP > 0 And AUX6 > -9999 Then Print(1, Format((AUX6), "0.00") & Chr(9))
+        If AUX6_TYP > 0 And AUX6 > -9999 Then Print(1, Format(AUX6, "0.00") & Chr(9))
         If AUX6_TYP > 0 And AUX6 = -9999 Then Print(1, Chr(9))
-        If AUX7_ON > 0 And AUX7 > -9999 Then Print(1, Format((AUX7), "0.00") & Chr(9))
+        If AUX7_ON > 0 And AUX7 > -9999 Then Print(1, Format(AUX7, "0.00") & Chr(9))
         If AUX7_ON > 0 And AUX7 = -9999 Then Print(1, Chr(9))
 
         Print(1, Chr(13) & Chr(10))
