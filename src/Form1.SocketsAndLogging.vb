@@ -462,44 +462,44 @@ L2:
         ' Errors while writing the header are ignored from here on.
         On Error Resume Next
         Print(1, "TAB delimited data file. Format the Date & Time column as dd/mm/yyyy hh:mm:ss to see the seconds values")
-        Print(1, Chr(13) + Chr(10))
-        Print(1, Chr(13) + Chr(10))
+        Print(1, vbCrLf)
+        Print(1, vbCrLf)
         ' Header columns and their conditions must match LOG_DATA in the same order, or values
         ' land under the wrong heading.
-        Print(1, "Date & Time" + Chr(9))
+        Print(1, "Date & Time" + vbTab)
         Print(1, "Temp (")
-        If C_TEMP_BUTTON.Checked = True Then Print(1, "C)" & Chr(9))
-        If F_TEMP_BUTTON.Checked = True Then Print(1, "F)" & Chr(9))
+        If C_TEMP_BUTTON.Checked = True Then Print(1, "C)" & vbTab)
+        If F_TEMP_BUTTON.Checked = True Then Print(1, "F)" & vbTab)
         If Depth_Flag = 1 Then
             Print(1, "Depth (")
-            If M_DEPTH_BUTTON.Checked = True Then Print(1, "m)" & Chr(9))
-            If F_DEPTH_BUTTON.Checked = True Then Print(1, "f)" & Chr(9))
+            If M_DEPTH_BUTTON.Checked = True Then Print(1, "m)" & vbTab)
+            If F_DEPTH_BUTTON.Checked = True Then Print(1, "f)" & vbTab)
         End If
-        If Probe_type <> 1 Then Print(1, "Baro (mB)" + Chr(9))
+        If Probe_type <> 1 Then Print(1, "Baro (mB)" + vbTab)
         If Probe_type <> 7 And Probe_type <> 1 Then
-            Print(1, "pH" + Chr(9))
-            Print(1, "pHmV" + Chr(9))
-            Print(1, "ORP" + Chr(9))
+            Print(1, "pH" + vbTab)
+            Print(1, "pHmV" + vbTab)
+            Print(1, "ORP" + vbTab)
         End If
 
         If Probe_type <> 1 Then
-            Print(1, "DO (mg/L)" + Chr(9))
-            Print(1, "DO (%Sat)" + Chr(9))
-            Print(1, "EC (uS/cm) " + Chr(9))
-            Print(1, "SAL (PSU)" + Chr(9))
-            Print(1, "SSG (δt)" + Chr(9))
+            Print(1, "DO (mg/L)" + vbTab)
+            Print(1, "DO (%Sat)" + vbTab)
+            Print(1, "EC (uS/cm) " + vbTab)
+            Print(1, "SAL (PSU)" + vbTab)
+            Print(1, "SSG (δt)" + vbTab)
         End If
 
         ' An AUX column appears only when its type is above 0, and LOG_DATA applies the same test.
-        If AUX1_TYP > 0 Then Print(1, AUX1_TYPE.Text + " (" + AUX1_Units + ")" + Chr(9))
-        If AUX2_TYP > 0 Then Print(1, AUX2_TYPE.Text + " (" + AUX2_Units + ")" + Chr(9))
-        If AUX3_TYP > 0 Then Print(1, AUX3_TYPE.Text + " (" + AUX3_Units + ")" + Chr(9))
-        If AUX4_TYP > 0 Then Print(1, AUX4_TYPE.Text + " (" + AUX4_Units + ")" + Chr(9))
-        If AUX5_TYP > 0 Then Print(1, AUX5_TYPE.Text + " (" + AUX5_Units + ")" + Chr(9))
-        If AUX6_TYP > 0 Then Print(1, AUX6_TYPE.Text + " (" + AUX6_Units + ")" + Chr(9))
-        If AUX7_ON > 0 Then Print(1, "Ammonia (mg/L)" + Chr(9))
+        If AUX1_TYP > 0 Then Print(1, AUX1_TYPE.Text + " (" + AUX1_Units + ")" + vbTab)
+        If AUX2_TYP > 0 Then Print(1, AUX2_TYPE.Text + " (" + AUX2_Units + ")" + vbTab)
+        If AUX3_TYP > 0 Then Print(1, AUX3_TYPE.Text + " (" + AUX3_Units + ")" + vbTab)
+        If AUX4_TYP > 0 Then Print(1, AUX4_TYPE.Text + " (" + AUX4_Units + ")" + vbTab)
+        If AUX5_TYP > 0 Then Print(1, AUX5_TYPE.Text + " (" + AUX5_Units + ")" + vbTab)
+        If AUX6_TYP > 0 Then Print(1, AUX6_TYPE.Text + " (" + AUX6_Units + ")" + vbTab)
+        If AUX7_ON > 0 Then Print(1, "Ammonia (mg/L)" + vbTab)
 
-        Print(1, Chr(13) + Chr(10))
+        Print(1, vbCrLf)
         Logging_Flag = 1
         ' A count of -1 makes the first LOG_DATA call write a row at once.
         log_count = -1
@@ -545,55 +545,55 @@ L0:     log_count = 0
         Print(1, d.ToShortDateString())
         Print(1, " ")
         Print(1, d.ToLongTimeString)
-        Print(1, Chr(9))
+        Print(1, vbTab)
 
-        Print(1, Format(TEMP_OUT, "0.00") & Chr(9))
+        Print(1, Format(TEMP_OUT, "0.00") & vbTab)
 
-        If Depth_Flag = 1 Then Print(1, DEPTH_BOX.Text & Chr(9))
-        If Probe_type <> 1 Then Print(1, CStr(Baro_Box.Value) & Chr(9))
+        If Depth_Flag = 1 Then Print(1, DEPTH_BOX.Text & vbTab)
+        If Probe_type <> 1 Then Print(1, CStr(Baro_Box.Value) & vbTab)
         If Probe_type <> 7 And Probe_type <> 1 Then
             ' With PH_RANGE_FLAG at 1, pH and mV are left blank but their tabs are kept, so later
             ' columns stay aligned.
             If PH_RANGE_FLAG = 1 Then
-                Print(1, Chr(9))
+                Print(1, vbTab)
             Else
-                Print(1, Format(PH, "00.00") & Chr(9))
+                Print(1, Format(PH, "00.00") & vbTab)
             End If
 
             If PH_RANGE_FLAG = 1 Then
-                Print(1, Chr(9))
+                Print(1, vbTab)
             Else
-                Print(1, Format(MV, "0.0") & Chr(9))
+                Print(1, Format(MV, "0.0") & vbTab)
             End If
-            Print(1, CStr(ORP) & Chr(9))
+            Print(1, CStr(ORP) & vbTab)
         End If
 
         If Probe_type <> 1 Then
-            Print(1, Format(DOX, "0.00") & Chr(9))
-            Print(1, Format(DOPC, "0.0") & Chr(9))
-            Print(1, Format(EC, "0") & Chr(9))
-            Print(1, Format(SAL, "0.000") & Chr(9))
-            Print(1, Format(SSG, "0.000") & Chr(9))
+            Print(1, Format(DOX, "0.00") & vbTab)
+            Print(1, Format(DOPC, "0.0") & vbTab)
+            Print(1, Format(EC, "0") & vbTab)
+            Print(1, Format(SAL, "0.000") & vbTab)
+            Print(1, Format(SSG, "0.000") & vbTab)
         End If
 
         ' A value of -9999 marks a missing reading. It is written as an empty cell so the column
         ' count stays fixed.
-        If AUX1_TYP > 0 And AUX1 > -9999 Then Print(1, Format(AUX1, "0.00") & Chr(9))
-        If AUX1_TYP > 0 And AUX1 = -9999 Then Print(1, Chr(9))
-        If AUX2_TYP > 0 And AUX2 > -9999 Then Print(1, Format(AUX2, "0.00") & Chr(9))
-        If AUX2_TYP > 0 And AUX2 = -9999 Then Print(1, Chr(9))
-        If AUX3_TYP > 0 And AUX3 > -9999 Then Print(1, Format(AUX3, "0.00") & Chr(9))
-        If AUX3_TYP > 0 And AUX3 = -9999 Then Print(1, Chr(9))
-        If AUX4_TYP > 0 And AUX4 > -9999 Then Print(1, Format(AUX4, "0.00") & Chr(9))
-        If AUX4_TYP > 0 And AUX4 = -9999 Then Print(1, Chr(9))
-        If AUX5_TYP > 0 And AUX5 > -9999 Then Print(1, Format(AUX5, "0.00") & Chr(9))
-        If AUX5_TYP > 0 And AUX5 = -9999 Then Print(1, Chr(9))
-        If AUX6_TYP > 0 And AUX6 > -9999 Then Print(1, Format(AUX6, "0.00") & Chr(9))
-        If AUX6_TYP > 0 And AUX6 = -9999 Then Print(1, Chr(9))
-        If AUX7_ON > 0 And AUX7 > -9999 Then Print(1, Format(AUX7, "0.00") & Chr(9))
-        If AUX7_ON > 0 And AUX7 = -9999 Then Print(1, Chr(9))
+        If AUX1_TYP > 0 And AUX1 > -9999 Then Print(1, Format(AUX1, "0.00") & vbTab)
+        If AUX1_TYP > 0 And AUX1 = -9999 Then Print(1, vbTab)
+        If AUX2_TYP > 0 And AUX2 > -9999 Then Print(1, Format(AUX2, "0.00") & vbTab)
+        If AUX2_TYP > 0 And AUX2 = -9999 Then Print(1, vbTab)
+        If AUX3_TYP > 0 And AUX3 > -9999 Then Print(1, Format(AUX3, "0.00") & vbTab)
+        If AUX3_TYP > 0 And AUX3 = -9999 Then Print(1, vbTab)
+        If AUX4_TYP > 0 And AUX4 > -9999 Then Print(1, Format(AUX4, "0.00") & vbTab)
+        If AUX4_TYP > 0 And AUX4 = -9999 Then Print(1, vbTab)
+        If AUX5_TYP > 0 And AUX5 > -9999 Then Print(1, Format(AUX5, "0.00") & vbTab)
+        If AUX5_TYP > 0 And AUX5 = -9999 Then Print(1, vbTab)
+        If AUX6_TYP > 0 And AUX6 > -9999 Then Print(1, Format(AUX6, "0.00") & vbTab)
+        If AUX6_TYP > 0 And AUX6 = -9999 Then Print(1, vbTab)
+        If AUX7_ON > 0 And AUX7 > -9999 Then Print(1, Format(AUX7, "0.00") & vbTab)
+        If AUX7_ON > 0 And AUX7 = -9999 Then Print(1, vbTab)
 
-        Print(1, Chr(13) & Chr(10))
+        Print(1, vbCrLf)
 
 ' Flips the button colour on each call to show logging is active, whether or not a row was
 ' written.
