@@ -137,7 +137,6 @@ Partial Public Class Form1
     Dim AUX5_TYP As Integer
     Dim AUX6_TYP As Integer
 
-    Dim C As Double
 
     Dim AUX_DP As Integer
     Dim P1_STD As String

@@ -3,7 +3,6 @@ Option Explicit On
 Partial Public Class Form1
 	Inherits System.Windows.Forms.Form
 #Region "DECLARATIONS"
-	Private TEMP_DIV_FLAG As Single
 	Private port_flag As Integer
 	Private Depth_Flag As Integer
 	Private d As Date
@@ -25,9 +24,6 @@ Partial Public Class Form1
 	Private CRC As Single
 	Private CHK As Byte
 	Private PROBE_SW As Integer
-	Private CharX As String
-	Private CharY As String
-	Private Year As String
 	Private Day As String
 	Private Month As String
 	Private AUX1_GS_LSB As Byte
@@ -55,9 +51,6 @@ Partial Public Class Form1
 		
 		busy_flag = 0
 		Comms_Valid = 0
-		TEMP_DIV_FLAG = 0
-		CharX = ""
-		CharY = ""
 		port_flag = 0
 		'code for checking the serial port can be found in the help for the SerialPort object
 		
