@@ -10,7 +10,7 @@ Imports System.ComponentModel
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-#Region " Windows Form Designer generated code "
+#Region "Calibration Certificate"
 
     Private Sub SAVE_REPORT()
 
